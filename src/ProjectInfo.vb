@@ -241,11 +241,12 @@ Public Class ProjectInfo
             ProjectScreen.cbAgency.SelectedIndex = INIRead(InputFilePath, "PROJECT", "Agency", "")
             Dim str = System.IO.Path.GetDirectoryName(filename)
             Dim str1 = ProjectScreen.txtProjectName.Text
-            ' The output folder is the project file's folder with "\" plus the project name
-            ' removed. For example, C:\Runs\Site A\x.dice with name "Site A" gives C:\Runs.
+            ' The output folder is the project file's folder with the folder separator ("\" on
+            ' Windows) plus the project name removed. For example, C:\Runs\Site A\x.dice with
+            ' name "Site A" gives C:\Runs.
             ' Replace removes every match and is case-sensitive, so a folder not named exactly
             ' after the project is left whole.
-            Dim strout = Replace(str, "\" + str1, "")
+            Dim strout = Replace(str, System.IO.Path.DirectorySeparatorChar & str1, "")
             ProjectScreen.txtProjectOutput.Text = strout
 
             ProjectScreen.txtInventoryYear.Text = INIRead(InputFilePath, "PROJECT", "InventoryYear", "")
@@ -278,7 +279,7 @@ Public Class ProjectInfo
             EngineScreen.txtEngineAnnualUsage.Text = INIRead(InputFilePath, "ENGINE", "EngAnnualUsage", "")
             EngineScreen.cbEngineAnnualUsageUnits.SelectedIndex = INIRead(InputFilePath, "ENGINE", "AnnualUnits", "")
             EngineScreen.txtDieselEF.Text = INIRead(InputFilePath, "ENGINE", "DieselEF", "")
-            EngineScreen.cbEngineAnnualUsageUnits.SelectedIndex = INIRead(InputFilePath, "ENGINE", "EFUnits", "")
+            EngineScreen.cbDieselEFUnits.SelectedIndex = INIRead(InputFilePath, "ENGINE", "EFUnits", "")
             EngineScreen.txtDieselEmissions.Text = INIRead(InputFilePath, "ENGINE", "DieselEms", "")
 
             EngineScreen.cbStackOrientation.SelectedIndex = INIRead(InputFilePath, "STACK", "STKOrientation", "")

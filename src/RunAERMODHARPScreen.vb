@@ -233,7 +233,7 @@ Partial Public Class RunAERMODHARPScreen
             INIConnect.INIWrite(f, "ENGINE", "EngAnnualUsage", GF.EngineScreen.txtEngineAnnualUsage.Text)
             INIConnect.INIWrite(f, "ENGINE", "AnnualUnits", GF.EngineScreen.cbEngineAnnualUsageUnits.SelectedIndex)
             INIConnect.INIWrite(f, "ENGINE", "DieselEF", GF.EngineScreen.txtDieselEF.Text)
-            INIConnect.INIWrite(f, "ENGINE", "EFUnits", GF.EngineScreen.cbEngineAnnualUsageUnits.SelectedIndex)
+            INIConnect.INIWrite(f, "ENGINE", "EFUnits", GF.EngineScreen.cbDieselEFUnits.SelectedIndex)
             INIConnect.INIWrite(f, "ENGINE", "DieselEms", GF.EngineScreen.txtDieselEmissions.Text)
             INIConnect.INIWrite(f, "STACK", "STKOrientation", GF.EngineScreen.cbStackOrientation.SelectedIndex)
             INIConnect.INIWrite(f, "STACK", "STKHeight", GF.EngineScreen.txtStackHeight.Text)

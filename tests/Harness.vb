@@ -84,7 +84,8 @@ Public Module Harness
                        CType(owner, FolderBrowserDialog).SelectedPath = Path
                        all.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                    Else
-                       all.OfType(Of ComboBox).First(Function(c) c.Text = "").Text = Path
+                       ' The second list box is the file name; the first holds the file types.
+                       all.OfType(Of ComboBox).ElementAt(1).Text = Path
                        all.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                    End If
                End Sub
