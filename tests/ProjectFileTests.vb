@@ -1,16 +1,17 @@
 Public Class ProjectFileTests
 
-    ''' <summary>A folder with a surface and a profile met file, new for each test.</summary>
+    ''' <summary>A folder with a surface and a profile met file (from data), new for each test.</summary>
     Friend Shared Function NewFolder(Name As String) As String
         Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "DICE " & Name & " " & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(Folder)
-        IO.File.WriteAllText(IO.Path.Combine(Folder, "met.SFC"), "")
-        IO.File.WriteAllText(IO.Path.Combine(Folder, "met.PFL"), "")
+        For Each Met In {"met.SFC", "met.PFL"}
+            IO.File.Copy(IO.Path.Combine(GF.AppPath(), "data", Met), IO.Path.Combine(Folder, Met))
+        Next
         Return Folder
     End Function
 
     ''' <summary>Fills the project screen as a user would, and makes the run folder.</summary>
-    Friend Shared Sub FillProject(Folder As String, Name As String)
+    Friend Shared Sub FillProject(Folder As String, Name As String, Optional MakeRunFolder As Boolean = True)
         Dim p = GF.ProjectScreen
         p.txtProjectName.Text = Name
         p.cbAgency.SelectedItem = "South Coast AQMD"
@@ -19,7 +20,7 @@ Public Class ProjectFileTests
         p.txtSurfaceMet.Text = IO.Path.Combine(Folder, "met.SFC")
         p.txtProfileMet.Text = IO.Path.Combine(Folder, "met.PFL")
         p.txtBaseElev.Text = "12"
-        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, Name))
+        If MakeRunFolder Then IO.Directory.CreateDirectory(IO.Path.Combine(Folder, Name))
     End Sub
 
     Private Shared Function Values() As String()
