@@ -181,7 +181,7 @@ Partial Public Class RunAERMODHARPScreen
             Dim strFullFilePath As String = projectpath + "\ResCancerHRAInput.hra"
             Dim strHraFilePath As String
 
-            strHraFilePath = GF.AppPath() + "\HRACalc.exe "
+            strHraFilePath = GF.AppPath() + "\HRACalc.exe"
 
             Dim process As New Process
             ' The input path is quoted so that project paths containing spaces reach the
@@ -208,7 +208,7 @@ Partial Public Class RunAERMODHARPScreen
             Dim strFullFilePath As String = projectpath + "\WorkerCancerHRAInput.hra"
             Dim strHraFilePath As String
 
-            strHraFilePath = GF.AppPath() + "\HRACalc.exe "
+            strHraFilePath = GF.AppPath() + "\HRACalc.exe"
 
             Dim process As New Process
             Dim processStartInfo As New ProcessStartInfo(strHraFilePath, """" + strFullFilePath + """")
@@ -231,7 +231,7 @@ Partial Public Class RunAERMODHARPScreen
             Dim strFullFilePath As String = projectpath + "\ResChronicHRAInput.hra"
             Dim strHraFilePath As String
 
-            strHraFilePath = GF.AppPath() + "\HRACalc.exe "
+            strHraFilePath = GF.AppPath() + "\HRACalc.exe"
 
             Dim process As New Process
             Dim processStartInfo As New ProcessStartInfo(strHraFilePath, """" + strFullFilePath + """")
@@ -254,7 +254,7 @@ Partial Public Class RunAERMODHARPScreen
             Dim strFullFilePath As String = projectpath + "\WorkerChronicHRAInput.hra"
             Dim strHraFilePath As String
 
-            strHraFilePath = GF.AppPath() + "\HRACalc.exe "
+            strHraFilePath = GF.AppPath() + "\HRACalc.exe"
 
             Dim process As New Process
             Dim processStartInfo As New ProcessStartInfo(strHraFilePath, """" + strFullFilePath + """")

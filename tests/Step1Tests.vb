@@ -21,8 +21,9 @@ Public Class Step1Tests
         r.rbDefaultGrid.Checked = True
         r.chkDistrictRiskDefaults.Checked = True
         GF.RiskScreen.txtFlagpole.Text = "0"
-        GF.RiskScreen.chkRes8Hr.Checked = False
-        GF.RiskScreen.chkWorker8Hr.Checked = False
+        For Each Box In {GF.RiskScreen.chkRes8Hr, GF.RiskScreen.chkWorker8Hr, GF.RiskScreen.chkResAF, GF.RiskScreen.chkWorkerAF}
+            Box.Checked = False
+        Next
         Main.RunAERMODAndRiskToolStripMenuItem.PerformClick()
         Return IO.Path.Combine(Folder, Name)
     End Function
