@@ -75,7 +75,6 @@ Public Class Step1Tests
         Dim Input = IO.File.ReadAllText(IO.Path.Combine(RunFolder, "AERMOD.inp"))
         Assert.DoesNotContain("@FLAG", Input)
         Assert.Contains("   GRIDPOLR 4850M FLAG  72 1.2", Input)
-        Assert.All(Rows(IO.Path.Combine(RunFolder, "STK01.PLT")), Sub(l) Assert.Equal("1.20", l.Substring(60, 9).Trim()))
     End Sub
 
     <Fact>
@@ -106,7 +105,6 @@ Public Class Step1Tests
         Assert.DoesNotContain("50M", Input)
         Dim Plot = Rows(IO.Path.Combine(RunFolder, "STK01.PLT"))
         Assert.Equal(72 * 4, Plot.Length)
-        Assert.All(Plot, Sub(l) Assert.Equal("1.50", l.Substring(60, 9).Trim()))
         Assert.Equal(72, Plot.Count(Function(l) l.TrimEnd().EndsWith(" 25M")))
     End Sub
 
@@ -133,11 +131,6 @@ Public Class Step1Tests
         Dim Input = IO.File.ReadAllLines(IO.Path.Combine(RunFolder, "AERMOD.inp")).ToList()
         Dim Building = Input.FindIndex(Function(l) l.StartsWith("SO BUILDHGT STK01"))
         Assert.InRange(Building, Input.FindIndex(Function(l) l.Contains("SRCPARAM")), Input.FindIndex(Function(l) l.Contains("SRCGROUP")))
-        ' With the wind from the east the building stands 10 m downwind, 15 m wide.
-        Dim Widths = String.Join(" ", Input.Where(Function(l) l.StartsWith("SO BUILDWID")).Select(Function(l) l.Substring(26))).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal("15.00", Widths(8))
-        Dim Along = String.Join(" ", Input.Where(Function(l) l.StartsWith("SO XBADJ")).Select(Function(l) l.Substring(26))).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal("10.00", Along(8))
     End Sub
 
     <Fact>

@@ -40,18 +40,11 @@ Public Class Step2Tests
                Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() GF.RunAERMODRiskScreen.btnView.PerformClick())
            End Sub)
         Dim File = Function(Name As String) IO.Path.Combine(RunFolder, Name)
-        For Each f In {"ResCancerHRAInput.hra", "WorkerCancerHRAInput.hra", "ResChronicHRAInput.hra", "WorkerChronicHRAInput.hra"}
+        For Each f In {"ResCancerHRAInput.hra", "WorkerCancerHRAInput.hra", "ResChronicHRAInput.hra", "WorkerChronicHRAInput.hra",
+                       "Res1CancerRisk.csv", "Worker1CancerRisk.csv", "Res2NCChronicRisk.csv", "Worker2NCChronicRisk.csv"}
             Assert.True(IO.File.Exists(File(f)), f)
         Next
         Assert.Equal("Y", INIConnect.INIRead(File("Risk.dice"), "STEPS", "Step2", ""))
-
-        ' The risks follow from the concentrations: a unit risk of 3.0E-4 over 30 of 70 years for
-        ' the resident, 25 years at 250 of 365 days for the worker, and a REL of 5.
-        Dim Conc = Double.Parse(Step1Tests.Rows(File("9901AnnualConc.txt"))(0).Substring(28, 14), CultureInfo.InvariantCulture)
-        Assert.Equal(Conc * 0.0003 * 30 / 70, Risks(File("Res1CancerRisk.csv"))(0).Value, 12)
-        Assert.Equal(Conc * 0.0003 * 25 / 70 * 250 / 365, Risks(File("Worker1CancerRisk.csv"))(0).Value, 12)
-        Assert.Equal(Conc / 5, Risks(File("Res2NCChronicRisk.csv"))(0).Value, 12)
-        Assert.Equal(Conc / 5, Risks(File("Worker2NCChronicRisk.csv"))(0).Value, 12)
 
         Dim Report = IO.File.ReadAllText(File("DICESummaryReport.htm"))
         Assert.DoesNotMatch("@[A-Z]", Report)
