@@ -111,6 +111,19 @@ Public Module Harness
         Return Main.Panel2.Controls.Cast(Of Control).Single(Function(c) c.Visible)
     End Function
 
+    ''' <summary>True when the steps ask Main to close; the close is held back for the other tests.</summary>
+    Public Function ClosesMain(Steps As Action) As Boolean
+        Dim Closing As Boolean = False
+        Dim Hold As FormClosingEventHandler = Sub(s, e)
+                                                  Closing = True
+                                                  e.Cancel = True
+                                              End Sub
+        AddHandler Main.FormClosing, Hold
+        Steps()
+        RemoveHandler Main.FormClosing, Hold
+        Return Closing
+    End Function
+
     ''' <summary>Types Key into Box through its KeyPress handlers; True when they let it in.</summary>
     Public Function Typed(Box As Control, Key As Char) As Boolean
         Dim e As New KeyPressEventArgs(Key)

@@ -104,15 +104,7 @@ Public Class Step2Tests
         UI(Sub()
                Main.RunAERMODAndRiskToolStripMenuItem.PerformClick()
                GF.RunAERMODRiskScreen.btnFinished.Enabled = True
-               Dim Closing As Boolean = False
-               Dim Hold As FormClosingEventHandler = Sub(s, e)
-                                                         Closing = True
-                                                         e.Cancel = True
-                                                     End Sub
-               AddHandler Main.FormClosing, Hold
-               GF.RunAERMODRiskScreen.btnFinished.PerformClick()
-               RemoveHandler Main.FormClosing, Hold
-               Assert.True(Closing)
+               Assert.True(ClosesMain(Sub() GF.RunAERMODRiskScreen.btnFinished.PerformClick()))
            End Sub)
     End Sub
 

@@ -66,16 +66,7 @@ Public Class WizardTests
     <Fact>
     Public Sub FileExitClosesDICE()
         UI(Sub()
-               Dim Closing As Boolean = False
-               ' The close is seen and held back, so that the other tests keep their window.
-               Dim Hold As FormClosingEventHandler = Sub(s, e)
-                                                         Closing = True
-                                                         e.Cancel = True
-                                                     End Sub
-               AddHandler Main.FormClosing, Hold
-               Main.ExitToolStripMenuItem.PerformClick()
-               RemoveHandler Main.FormClosing, Hold
-               Assert.True(Closing)
+               Assert.True(ClosesMain(Sub() Main.ExitToolStripMenuItem.PerformClick()))
            End Sub)
     End Sub
 
