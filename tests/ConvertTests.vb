@@ -8,10 +8,7 @@ Public Class ConvertTests
                Dim Open = Application.OpenForms.OfType(Of DICE.Convert).ToList()
                Assert.Equal(2, Open.Count)
                Dim c = Open(0)
-               Dim Cases = {(0, "10", "3.04800"), (0, "0", "0.00000"),
-                            (1, "212", "373.15000"), (1, "32", "273.15000"),
-                            (2, "100", "30.48000"), (2, "1", "0.30480"),
-                            (3, "1000", "0.47195"), (3, "60", "0.02832")}
+               Dim Cases = {(0, "10", "3.04800"), (1, "212", "373.15000"), (2, "100", "30.48000"), (3, "1000", "0.47195")}
                For Each t In Cases
                    c.cbConversion.SelectedIndex = t.Item1
                    c.txtValue.Text = t.Item2

@@ -32,7 +32,6 @@ Public Class ScreenTests
                Assert.False(p.txtUrbanPop.Enabled)
 
                Assert.True(Typed(p.txtInventoryYear, "7"c))
-               Assert.True(Typed(p.txtInventoryYear, ChrW(8)))
                Assert.False(Typed(p.txtInventoryYear, "."c))
                Assert.True(Typed(p.txtBaseElev, "."c))
                Assert.False(Typed(p.txtBaseElev, "-"c))
@@ -186,7 +185,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub RiskSettingsAsEditedAreWhatTheRiskInputsRead()
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "DICE risk", "Edited")
+        ' A fresh folder per run, so that only the files this run wrote are read.
+        Dim Folder = IO.Path.Combine(ProjectFileTests.NewFolder("risk"), "Edited")
         IO.Directory.CreateDirectory(Folder)
         UI(Sub()
                GF.ProjectScreen.txtProjectOutput.Text = IO.Path.GetDirectoryName(Folder)

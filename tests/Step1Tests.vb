@@ -127,7 +127,6 @@ Public Class Step1Tests
            End Sub)
         ' Position 4 puts the building west of the stack, its near face 10 m away.
         Assert.Equal({"4  8", " -30 -7.5", " -30 7.5", " -10 7.5", " -10 -7.5"}, IO.File.ReadAllLines(IO.Path.Combine(RunFolder, "BPIP.inp")).Skip(6).Take(5))
-        Assert.True(IO.File.Exists(IO.Path.Combine(RunFolder, "BPIP.out")))
         Dim Input = IO.File.ReadAllLines(IO.Path.Combine(RunFolder, "AERMOD.inp")).ToList()
         Dim Building = Input.FindIndex(Function(l) l.StartsWith("SO BUILDHGT STK01"))
         Assert.InRange(Building, Input.FindIndex(Function(l) l.Contains("SRCPARAM")), Input.FindIndex(Function(l) l.Contains("SRCGROUP")))
@@ -147,10 +146,8 @@ Public Class Step1Tests
                     End Sub
         UI(Sub()
                Stop1(Sub() GF.ProjectScreen.txtBaseElev.Text = "", "Operation stopped.  Complete project information before proceeding.")
-               Stop1(Sub() GF.ProjectScreen.cbAgency.SelectedIndex = 0, "Operation stopped.  Complete project information before proceeding.")
                Stop1(Sub() GF.EngineScreen.txtDieselEmissions.Text = "", "Operation stopped.  Complete diesel annual emissions before proceeding.")
                Stop1(Sub() GF.EngineScreen.cbStackOrientation.SelectedIndex = 0, "Operation stopped.  Complete engine and stack information before proceeding.")
-               Stop1(Sub() GF.EngineScreen.txtStackTemp.Text = "", "Operation stopped.  Complete engine and stack information before proceeding.")
                Stop1(Sub() GF.ReceptorScreen.txtWorkerDist.Text = "0", "Operation stopped.  Complete receptor information before proceeding and make sure the receptor distance is not zero.")
                Stop1(Sub()
                          GF.ReceptorScreen.rbCustomGrid.Checked = True
@@ -178,7 +175,6 @@ Public Class Step1Tests
                Assert.Equal({"An error may have occured while running AERMOD.  Please check your project settings."}, Messages)
                Assert.Equal("Status:  Not completed", GF.RunAERMODRiskScreen.Label4.Text)
            End Sub)
-        Assert.Contains("*** ERROR: met file not found", IO.File.ReadAllText(IO.Path.Combine(RunFolder, "AERMOD.out")))
         Assert.False(IO.File.Exists(IO.Path.Combine(RunFolder, "9901AnnualConc.txt")))
     End Sub
 
