@@ -2,10 +2,10 @@ Imports System.Globalization
 
 Public Class Step1Tests
 
-    ''' <summary>Fills every screen for a run on the default grid with no flagpole and no downwash.</summary>
-    Friend Shared Function FillRun(Name As String) As String
+    ''' <summary>Fills every screen for a run on the default grid with no flagpole and no downwash, and makes the run folder unless told not to.</summary>
+    Friend Shared Function FillRun(Name As String, Optional MakeRunFolder As Boolean = True) As String
         Dim Folder = ProjectFileTests.NewFolder(Name)
-        ProjectFileTests.FillProject(Folder, Name, False)
+        ProjectFileTests.FillProject(Folder, Name, MakeRunFolder)
         GF.ProjectScreen.rbRural.Checked = True
         GF.ProjectScreen.chkBuildingDownwash.Checked = False
         Dim eng = GF.EngineScreen
@@ -37,7 +37,7 @@ Public Class Step1Tests
     Public Sub Step1OnTheDefaultGridWritesTheConcentrations()
         Dim RunFolder As String = Nothing
         UI(Sub()
-               RunFolder = FillRun("Default")
+               RunFolder = FillRun("Default", False)
                Answers.Enqueue(DialogResult.Yes)
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
                Assert.Equal({RunFolder.Replace("/Default", "\Default") & " does not exist." & vbCr & "Do you want to create this directory?",
@@ -68,7 +68,6 @@ Public Class Step1Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = FillRun("DefaultFlag")
-               IO.Directory.CreateDirectory(RunFolder)
                GF.RiskScreen.txtFlagpole.Text = "1.2"
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
            End Sub)
@@ -82,7 +81,6 @@ Public Class Step1Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = FillRun("Custom")
-               IO.Directory.CreateDirectory(RunFolder)
                Dim r = GF.ReceptorScreen
                r.rbCustomGrid.Checked = True
                r.chkDist1.Checked = True
@@ -113,7 +111,6 @@ Public Class Step1Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = FillRun("Downwash")
-               IO.Directory.CreateDirectory(RunFolder)
                GF.ProjectScreen.chkBuildingDownwash.Checked = True
                Dim b = GF.BuildingScreen
                b.cbBuildingPosition.SelectedIndex = 4
@@ -136,7 +133,6 @@ Public Class Step1Tests
     Public Sub Step1StopsOnIncompleteInputsWithTheirMessages()
         Dim Stop1 = Sub(Change As Action, Message As String)
                         FillRun("Checks")
-                        IO.Directory.CreateDirectory(IO.Path.Combine(GF.ProjectScreen.txtProjectOutput.Text, "Checks"))
                         Change()
                         GF.RunAERMODRiskScreen.Label4.Text = "Status:  Not completed"
                         Messages.Clear()
@@ -169,7 +165,6 @@ Public Class Step1Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = FillRun("NoMet")
-               IO.Directory.CreateDirectory(RunFolder)
                IO.File.Delete(GF.ProjectScreen.txtProfileMet.Text)
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
                Assert.Equal({"An error may have occured while running AERMOD.  Please check your project settings."}, Messages)

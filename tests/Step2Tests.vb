@@ -33,7 +33,6 @@ Public Class Step2Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = Step1Tests.FillRun("Risk")
-               IO.Directory.CreateDirectory(RunFolder)
                RunBothSteps()
                Assert.Equal({"GLCs have been calculated." & vbCrLf & "Would you like to calculate health risks now (Step 2)?"}, Messages)
                ' Step 3 opens the report that Step 2 wrote.
@@ -68,7 +67,6 @@ Public Class Step2Tests
         Dim RunFolder As String = Nothing
         UI(Sub()
                RunFolder = Step1Tests.FillRun("CustomRisk")
-               IO.Directory.CreateDirectory(RunFolder)
                Dim r = GF.ReceptorScreen
                r.rbCustomGrid.Checked = True
                Dim Boxes = {(r.chkDist1, r.txtDist1, "25"), (r.chkDist2, r.txtDist2, ""), (r.chkDist3, r.txtDist3, "60"),
@@ -91,7 +89,7 @@ Public Class Step2Tests
     <Fact>
     Public Sub Step2AndStep3AskForTheStepsBeforeThem()
         UI(Sub()
-               Step1Tests.FillRun("Early")
+               Step1Tests.FillRun("Early", False)
                GF.RunAERMODRiskScreen.btnStep2.PerformClick()
                GF.RunAERMODRiskScreen.btnView.PerformClick()
                Assert.Equal({"Cannot locate the concentration file.  Please complete Step 1 first.",
