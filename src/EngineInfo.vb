@@ -16,7 +16,7 @@ Public Class EngineInfo
             ' Velocity = flow / (π d² / 4). Example: 0.5 m^3/s through a 0.1 m diameter gives 0.5
             ' / 0.0078540 = 63.66198 m/s.
             StackSQVelocity = (Val(txtStackExitFlowRate.Text) / ((Math.PI * (SQDiameter ^ 2)) / 4))
-            txtStackVelocity.Text = Format(StackSQVelocity, "0.00000")
+            txtStackVelocity.Text = StackSQVelocity.ToString("0.00000", Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
 
@@ -30,7 +30,7 @@ Public Class EngineInfo
             ' No zero guard is needed here: a diameter of "0.0" passes the text test but only
             ' gives a flow of 0, with no division.
             StackSQFlowRate = Val(txtStackVelocity.Text) * Math.PI * (SQDiameter ^ 2) / 4
-            txtStackExitFlowRate.Text = Format(StackSQFlowRate, "0.00000")
+            txtStackExitFlowRate.Text = StackSQFlowRate.ToString("0.00000", Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
 
@@ -125,9 +125,9 @@ Public Class EngineInfo
             ' = 3.3 lb.
             LbHrEmissions = DieselEF * EngineHP * LoadFactor * AnnualUsage * (1 - Control) * 0.0022
 
-            ' ToString writes the full unrounded Double, unlike the five-decimal Format used for
-            ' the stack fields.
-            txtDieselEmissions.Text = LbHrEmissions.ToString
+            ' ToString writes the full unrounded Double, unlike the five-decimal format used for
+            ' the stack fields. Both write "." as the decimal point, which is what Val reads.
+            txtDieselEmissions.Text = LbHrEmissions.ToString(Globalization.CultureInfo.InvariantCulture)
         Catch ex As Exception
             ' Only exceptions reach here. A blank field is read as 0 by Val and gives a result of
             ' 0, not this message.
@@ -160,98 +160,98 @@ Public Class EngineInfo
         ' lower limit (50/51, 100/101 … 4500/4501), so every HP matches exactly one branch. 0
         ' falls in the first band.
         If HP < 51 Then
-            txtStackHeight.Text = 2.1
-            txtStackDiameter.Text = 0.06
+            txtStackHeight.Text = "2.1"
+            txtStackDiameter.Text = "0.06"
             txtStackTemp.Text = 813
-            txtStackVelocity.Text = 47.1
+            txtStackVelocity.Text = "47.1"
         ElseIf HP > 50 And HP < 101 Then
-            txtStackHeight.Text = 2.4
-            txtStackDiameter.Text = 0.07
+            txtStackHeight.Text = "2.4"
+            txtStackDiameter.Text = "0.07"
             txtStackTemp.Text = 797
-            txtStackVelocity.Text = 56.9
+            txtStackVelocity.Text = "56.9"
         ElseIf HP > 100 And HP < 151 Then
-            txtStackHeight.Text = 2.4
-            txtStackDiameter.Text = 0.09
+            txtStackHeight.Text = "2.4"
+            txtStackDiameter.Text = "0.09"
             txtStackTemp.Text = 755
             txtStackVelocity.Text = 53
         ElseIf HP > 150 And HP < 176 Then
-            txtStackHeight.Text = 2.4
-            txtStackDiameter.Text = 0.1
+            txtStackHeight.Text = "2.4"
+            txtStackDiameter.Text = "0.1"
             txtStackTemp.Text = 795
-            txtStackVelocity.Text = 46.9
+            txtStackVelocity.Text = "46.9"
         ElseIf HP > 175 And HP < 201 Then
-            txtStackHeight.Text = 2.9
-            txtStackDiameter.Text = 0.1
+            txtStackHeight.Text = "2.9"
+            txtStackDiameter.Text = "0.1"
             txtStackTemp.Text = 761
-            txtStackVelocity.Text = 55.5
+            txtStackVelocity.Text = "55.5"
         ElseIf HP > 200 And HP < 276 Then
             txtStackHeight.Text = 3
-            txtStackDiameter.Text = 0.11
+            txtStackDiameter.Text = "0.11"
             txtStackTemp.Text = 780
-            txtStackVelocity.Text = 56.4
+            txtStackVelocity.Text = "56.4"
         ElseIf HP > 275 And HP < 301 Then
             txtStackHeight.Text = 3
-            txtStackDiameter.Text = 0.13
+            txtStackDiameter.Text = "0.13"
             txtStackTemp.Text = 789
-            txtStackVelocity.Text = 57.4
+            txtStackVelocity.Text = "57.4"
         ElseIf HP > 300 And HP < 401 Then
             txtStackHeight.Text = 3
-            txtStackDiameter.Text = 0.13
+            txtStackDiameter.Text = "0.13"
             txtStackTemp.Text = 780
-            txtStackVelocity.Text = 63.9
+            txtStackVelocity.Text = "63.9"
         ElseIf HP > 400 And HP < 501 Then
-            txtStackHeight.Text = 3.1
-            txtStackDiameter.Text = 0.15
+            txtStackHeight.Text = "3.1"
+            txtStackDiameter.Text = "0.15"
             txtStackTemp.Text = 770
-            txtStackVelocity.Text = 59.4
+            txtStackVelocity.Text = "59.4"
         ElseIf HP > 500 And HP < 601 Then
-            txtStackHeight.Text = 3.4
-            txtStackDiameter.Text = 0.15
+            txtStackHeight.Text = "3.4"
+            txtStackDiameter.Text = "0.15"
             txtStackTemp.Text = 786
-            txtStackVelocity.Text = 69.8
+            txtStackVelocity.Text = "69.8"
         ElseIf HP > 600 And HP < 751 Then
-            txtStackHeight.Text = 3.7
-            txtStackDiameter.Text = 0.2
+            txtStackHeight.Text = "3.7"
+            txtStackDiameter.Text = "0.2"
             txtStackTemp.Text = 764
-            txtStackVelocity.Text = 57.8
+            txtStackVelocity.Text = "57.8"
         ElseIf HP > 750 And HP < 826 Then
-            txtStackHeight.Text = 3.7
-            txtStackDiameter.Text = 0.2
+            txtStackHeight.Text = "3.7"
+            txtStackDiameter.Text = "0.2"
             txtStackTemp.Text = 755
-            txtStackVelocity.Text = 55.8
+            txtStackVelocity.Text = "55.8"
         ElseIf HP > 825 And HP < 1151 Then
-            txtStackHeight.Text = 3.8
-            txtStackDiameter.Text = 0.25
+            txtStackHeight.Text = "3.8"
+            txtStackDiameter.Text = "0.25"
             txtStackTemp.Text = 775
-            txtStackVelocity.Text = 53.5
+            txtStackVelocity.Text = "53.5"
         ElseIf HP > 1150 And HP < 1501 Then
-            txtStackHeight.Text = 4.3
-            txtStackDiameter.Text = 0.25
+            txtStackHeight.Text = "4.3"
+            txtStackDiameter.Text = "0.25"
             txtStackTemp.Text = 750
-            txtStackVelocity.Text = 52.2
+            txtStackVelocity.Text = "52.2"
         ElseIf HP > 1500 And HP < 1851 Then
-            txtStackHeight.Text = 4.9
-            txtStackDiameter.Text = 0.3
+            txtStackHeight.Text = "4.9"
+            txtStackDiameter.Text = "0.3"
             txtStackTemp.Text = 751
-            txtStackVelocity.Text = 57.4
+            txtStackVelocity.Text = "57.4"
         ElseIf HP > 1850 And HP < 2501 Then
-            txtStackHeight.Text = 5.3
-            txtStackDiameter.Text = 0.36
+            txtStackHeight.Text = "5.3"
+            txtStackDiameter.Text = "0.36"
             txtStackTemp.Text = 750
-            txtStackVelocity.Text = 51.8
+            txtStackVelocity.Text = "51.8"
         ElseIf HP > 2500 And HP < 3501 Then
-            txtStackHeight.Text = 6.1
-            txtStackDiameter.Text = 0.46
+            txtStackHeight.Text = "6.1"
+            txtStackDiameter.Text = "0.46"
             txtStackTemp.Text = 747
-            txtStackVelocity.Text = 45.1
+            txtStackVelocity.Text = "45.1"
         ElseIf HP > 3500 And HP < 4501 Then
-            txtStackHeight.Text = 7.6
-            txtStackDiameter.Text = 0.51
+            txtStackHeight.Text = "7.6"
+            txtStackDiameter.Text = "0.51"
             txtStackTemp.Text = 753
-            txtStackVelocity.Text = 45.6
+            txtStackVelocity.Text = "45.6"
         ElseIf HP > 4500 Then
-            txtStackHeight.Text = 7.6
-            txtStackDiameter.Text = 0.58
+            txtStackHeight.Text = "7.6"
+            txtStackDiameter.Text = "0.58"
             txtStackTemp.Text = 786
             txtStackVelocity.Text = 40
         End If
@@ -264,7 +264,7 @@ Public Class EngineInfo
         Try
             SQDiameter = Val(txtStackDiameter.Text)
             StackSQFlowRate = Val(txtStackVelocity.Text) * Math.PI * (SQDiameter ^ 2) / 4
-            txtStackExitFlowRate.Text = Format(StackSQFlowRate, "0.00000")
+            txtStackExitFlowRate.Text = StackSQFlowRate.ToString("0.00000", Globalization.CultureInfo.InvariantCulture)
         Catch ex As Exception
 
         End Try

@@ -399,15 +399,21 @@ Public Class ProjectInfo
             Dim step1 = INIRead(InputFilePath, "STEPS", "Step1", "")
             If step1 = "Y" Then
                 RunAERMODRiskScreen.Label4.Text = "Status:  Completed"
+            Else
+                RunAERMODRiskScreen.Label4.Text = "Status:  Not completed"
             End If
             Dim step2 = INIRead(InputFilePath, "STEPS", "Step2", "")
             If step2 = "Y" Then
                 RunAERMODRiskScreen.Label5.Text = "Status:  Completed"
+            Else
+                RunAERMODRiskScreen.Label5.Text = "Status:  Not completed"
             End If
-            ' The finish button is only ever enabled here, never disabled. A project without both
-            ' steps leaves it as it was.
+            ' The finish button is enabled only for a project with both steps done, so a project
+            ' opened after one that had them does not keep it.
             If step1 = "Y" And step2 = "Y" Then
                 RunAERMODRiskScreen.btnFinished.Enabled = True
+            Else
+                RunAERMODRiskScreen.btnFinished.Enabled = False
             End If
 
         Catch ex As Exception

@@ -197,6 +197,7 @@ Public Class ReceptorInfo
                     RiskScreen.txtRes8HrEF.Text = CStr(250)
                     RiskScreen.txtWorker8HrEF.Text = CStr(250)
                     RiskScreen.txtFlagpole.Text = CStr(0)
+                    MsgBox("Risk setting have been set to South Coast AQMD default values")
                 ElseIf ProjectScreen.cbAgency.SelectedItem = "Shasta County AQMD" Then
                     RiskScreen.cbResED.Text = CStr(30)
                     RiskScreen.cbWorkerED.Text = CStr(25)

@@ -13,28 +13,32 @@ Public Class SelectForm
 
         Try
             ' The relative path resolves against the current working directory.
-            Dim reader As New System.IO.StreamReader("DieselEngineStackParameters.csv")
-            Dim line_count As Integer = 0
-            Dim line As String()
-            Do While reader.Peek() <> -1
+            Using reader As New System.IO.StreamReader("DieselEngineStackParameters.csv")
+                Dim line_count As Integer = 0
+                Dim line As String()
+                Do While reader.Peek() <> -1
 
-                ' The first line is a header and is skipped.
-                If line_count > 0 Then
-                    line = Split(reader.ReadLine(), ",")
-                    ' Fields fill the seven columns in order; a line with more than seven fields
-                    ' throws, and one with fewer leaves the trailing columns empty.
-                    dt.Rows.Add(line)
-                Else
-                    reader.ReadLine()
-                End If
+                    ' The first line is a header and is skipped.
+                    If line_count > 0 Then
+                        line = Split(reader.ReadLine(), ",")
+                        ' Fields fill the seven columns in order; a line with more than seven fields
+                        ' throws, and one with fewer leaves the trailing columns empty.
+                        dt.Rows.Add(line)
+                    Else
+                        reader.ReadLine()
+                    End If
 
-                line_count = line_count + 1
+                    line_count = line_count + 1
 
-            Loop
+                Loop
+            End Using
             DataGridView1.DataSource = dt
-        Catch ex As Exception
-            ' Any failure, not only a missing file, lands here and leaves the grid unbound.
+        Catch ex As System.IO.FileNotFoundException
             MsgBox("Cannot load.  Stack parameters file is missing.")
+        Catch ex As Exception
+            ' Any other failure, such as a line with more than seven fields, is shown as it is and
+            ' leaves the grid unbound.
+            MsgBox("Cannot load.  Stack parameters file could not be read." & vbCrLf & ex.Message)
         End Try
     End Sub
     Private Sub btnSelect_Click(sender As Object, e As EventArgs) Handles btnSelect.Click

@@ -124,6 +124,17 @@ Public Module Harness
         Return Closing
     End Function
 
+    ''' <summary>Runs the steps as on a machine whose culture is Name.</summary>
+    Public Sub InCulture(Name As String, Steps As Action)
+        Dim Was = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Name)
+        Try
+            Steps()
+        Finally
+            Thread.CurrentThread.CurrentCulture = Was
+        End Try
+    End Sub
+
     ''' <summary>Types Key into Box through its KeyPress handlers; True when they let it in.</summary>
     Public Function Typed(Box As Control, Key As Char) As Boolean
         Dim e As New KeyPressEventArgs(Key)

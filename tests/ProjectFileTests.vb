@@ -146,6 +146,14 @@ Public Class ProjectFileTests
                Assert.Equal("Status:  Completed", GF.RunAERMODRiskScreen.Label4.Text)
                Assert.Equal("Status:  Completed", GF.RunAERMODRiskScreen.Label5.Text)
                Assert.True(GF.RunAERMODRiskScreen.btnFinished.Enabled)
+
+               ' A project whose steps are not done, opened next, shows them not done.
+               INIConnect.INIWrite(Dice, "STEPS", "Step1", "N")
+               INIConnect.INIWrite(Dice, "STEPS", "Step2", "N")
+               Main.OpenProjectToolStripMenuItem.PerformClick()
+               Assert.Equal("Status:  Not completed", GF.RunAERMODRiskScreen.Label4.Text)
+               Assert.Equal("Status:  Not completed", GF.RunAERMODRiskScreen.Label5.Text)
+               Assert.False(GF.RunAERMODRiskScreen.btnFinished.Enabled)
            End Sub)
     End Sub
 

@@ -75,7 +75,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub EngineScreenCalculatesEmissionsVelocityAndFlow()
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the results are still written as Val reads them.
+        UI(Sub() InCulture("de-DE", Sub()
                Dim eng = GF.EngineScreen
                Main.EngineInfoToolStripMenuItem.PerformClick()
                eng.txtEngineHP.Text = "100"
@@ -84,12 +85,12 @@ Public Class ScreenTests
                eng.txtDieselEF.Text = "0.15"
                eng.cbDieselEFUnits.SelectedIndex = 0
                eng.btnDieselEmissionsCalc.PerformClick()
-               Assert.Equal(3.3, Double.Parse(eng.txtDieselEmissions.Text), 9)
+               Assert.Equal(3.3, Val(eng.txtDieselEmissions.Text), 9)
                ' g/kw-hr is turned into g/bhp-hr first.
                eng.txtDieselEF.Text = "1.34"
                eng.cbDieselEFUnits.SelectedIndex = 1
                eng.btnDieselEmissionsCalc.PerformClick()
-               Assert.Equal(22, Double.Parse(eng.txtDieselEmissions.Text), 9)
+               Assert.Equal(22, Val(eng.txtDieselEmissions.Text), 9)
 
                eng.txtStackDiameter.Text = "0.1"
                eng.txtStackExitFlowRate.Text = "0.5"
@@ -100,7 +101,7 @@ Public Class ScreenTests
                eng.btnStackExitFlowRateCalc.PerformClick()
                Assert.Equal("0.13317", eng.txtStackExitFlowRate.Text)
                Assert.Empty(Messages)
-           End Sub)
+           End Sub))
     End Sub
 
     <Fact>
@@ -124,7 +125,7 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub EngineScreenFillsTheStackFromTheHorsepowerBand()
-        UI(Sub()
+        UI(Sub() InCulture("de-DE", Sub()
                Dim eng = GF.EngineScreen
                Main.EngineInfoToolStripMenuItem.PerformClick()
                eng.txtEngineHP.Text = ""
@@ -144,7 +145,7 @@ Public Class ScreenTests
                Assert.Equal("Energy Consumption Factor:", eng.Label1.Text)
                eng.cbEngineAnnualUsageUnits.SelectedIndex = 0
                Assert.Equal("Engine Horsepower:", eng.Label1.Text)
-           End Sub)
+           End Sub))
     End Sub
 
     <Fact>

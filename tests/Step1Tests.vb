@@ -25,6 +25,8 @@ Public Class Step1Tests
             Box.Checked = False
         Next
         Main.RunAERMODAndRiskToolStripMenuItem.PerformClick()
+        ' Checking the district defaults may have said that they were set.
+        Messages.Clear()
         Return IO.Path.Combine(Folder, Name)
     End Function
 
