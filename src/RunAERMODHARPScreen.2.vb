@@ -95,6 +95,8 @@ Partial Public Class RunAERMODHARPScreen
         ' still keeps the other inputs on disk.
         WriteProjectFile()
 
+        ' The BPIP and AERMOD input writers, declared here so that a failed write can close them.
+        Dim inputFILE As StreamWriter = Nothing
         If GF.ProjectScreen.chkBuildingDownwash.Checked = True Then
 
             ' Building data is required only when downwash is switched on.
@@ -238,8 +240,6 @@ Partial Public Class RunAERMODHARPScreen
                 ' application folder.
                 Dim BPIPinputfile = RunFolder + "\BPIP.inp"
 
-                Dim inputFILE As StreamWriter
-
                 inputFILE = New StreamWriter(BPIPinputfile, False)
 
                 ln = "'" + GF.ProjectScreen.txtProjectName.Text + "'"
@@ -297,7 +297,10 @@ Partial Public Class RunAERMODHARPScreen
                 inputFILE.Close()
 
             Catch ex As Exception
+                If inputFILE IsNot Nothing Then inputFILE.Close()
                 MessageBox.Show("An error occured while building the BPIP input file.")
+                ' BPIP is not run on a missing or partial input.
+                Exit Sub
             Finally
                 FileClose(1)
             End Try
@@ -349,8 +352,6 @@ Partial Public Class RunAERMODHARPScreen
         AERMODinputfileAnnual = AppPath() + "\AERMOD.inp"
 
         Try
-            Dim inputFILE As StreamWriter
-
             inputFILE = New StreamWriter(AERMODinputfileAnnual, False)
 
             inputFILE.WriteLine("**AERMOD INPUT FILE CREATED BY HARP DICE TOOL VERSION " + GF.DICEVersion.ToString)
@@ -1189,7 +1190,10 @@ Partial Public Class RunAERMODHARPScreen
             File.WriteAllText(AppPath() + "\AERMOD.inp", strAERMODtxt)
 
         Catch ex As Exception
+            If inputFILE IsNot Nothing Then inputFILE.Close()
             MessageBox.Show("An error occured while building the AERMOD input file.")
+            ' AERMOD is not run on a partial input or one left by an earlier run.
+            Exit Sub
         End Try
 
         ' RUN AERMOD
@@ -1204,6 +1208,9 @@ Partial Public Class RunAERMODHARPScreen
             Dim AERMODStartInfo As New System.Diagnostics.ProcessStartInfo(AERMODpath)
 
             AERMODprocess.StartInfo = AERMODStartInfo
+            ' A plotfile left by an earlier run is removed first, so only this run's can pass the
+            ' check below.
+            File.Delete(RunFolder + "\STK01.PLT")
             AERMODprocess.Start()
             ' This blocks until AERMOD exits, because the copies and the plotfile check depend on
             ' its output.

@@ -65,43 +65,43 @@ Partial Public Class RunAERMODHARPScreen
 
         Dim strline As String
 
-        Dim sr As New System.IO.StreamReader(filename)
+        Using sr As New System.IO.StreamReader(filename)
 
-        strline = sr.ReadLine
+            strline = sr.ReadLine
 
-        ' Station numbers and version are read from fixed 1-based columns of the header line. Val
-        ' turns blank or non-numeric text into 0, so a shifted layout yields 0 rather than an
-        ' error.
-        isurf = CInt(Val(Mid(strline, 54, 11)))
-        iprof = CInt(Val(Mid(strline, 37, 11)))
-        ionsite = CInt(Val(Mid(strline, 71, 11)))
-        iversion = CInt(Val(Mid(strline, 93, 11)))
+            ' Station numbers and version are read from fixed 1-based columns of the header line. Val
+            ' turns blank or non-numeric text into 0, so a shifted layout yields 0 rather than an
+            ' error.
+            isurf = CInt(Val(Mid(strline, 54, 11)))
+            iprof = CInt(Val(Mid(strline, 37, 11)))
+            ionsite = CInt(Val(Mid(strline, 71, 11)))
+            iversion = CInt(Val(Mid(strline, 93, 11)))
 
-        GF.MetSurfaceNo = isurf.ToString
-        GF.MetUpperNo = iprof.ToString
-        GF.MetOnsiteNo = ionsite.ToString
-        GF.MetVersion = iversion.ToString
+            GF.MetSurfaceNo = isurf.ToString
+            GF.MetUpperNo = iprof.ToString
+            GF.MetOnsiteNo = ionsite.ToString
+            GF.MetVersion = iversion.ToString
 
-        strline = sr.ReadLine
+            strline = sr.ReadLine
 
-        ' Left and CInt are used here without Val, so a non-numeric year field throws instead of
-        ' becoming 0.
-        ysyear = CInt(Microsoft.VisualBasic.Left(strline, 2))
-        ysmonth = CInt(Val(Mid(strline, 3, 3)))
-        ysday = CInt(Val(Mid(strline, 6, 3)))
-        yshour = CInt(Val(Mid(strline, 13, 3)))
+            ' Left and CInt are used here without Val, so a non-numeric year field throws instead of
+            ' becoming 0.
+            ysyear = CInt(Microsoft.VisualBasic.Left(strline, 2))
+            ysmonth = CInt(Val(Mid(strline, 3, 3)))
+            ysday = CInt(Val(Mid(strline, 6, 3)))
+            yshour = CInt(Val(Mid(strline, 13, 3)))
 
-        ' Two-digit year pivot: below 70 maps to the 2000s, otherwise to the 1900s. For example,
-        ' 05 becomes 2005 and 99 becomes 1999.
-        If ysyear < 70 Then
-            ysyear = ysyear + 2000
-        Else
-            ysyear = ysyear + 1900
-        End If
+            ' Two-digit year pivot: below 70 maps to the 2000s, otherwise to the 1900s. For example,
+            ' 05 becomes 2005 and 99 becomes 1999.
+            If ysyear < 70 Then
+                ysyear = ysyear + 2000
+            Else
+                ysyear = ysyear + 1900
+            End If
 
-        GF.MetYear = ysyear.ToString
+            GF.MetYear = ysyear.ToString
 
-        sr.Close()
+        End Using
 
     End Sub
 
@@ -133,8 +133,8 @@ Partial Public Class RunAERMODHARPScreen
         Dim fileworkncriskrec As String = projectpath + "\WorkNCChronicRisk.csv"
 
         ' File.Delete does not throw for a missing file. One Try covers all eight deletes, so a
-        ' failure on one skips the rest. Old outputs are cleared so stale results can't survive a
-        ' failed run.
+        ' failure on one, such as a file held open by another program, stops the run. Old outputs
+        ' are cleared so stale results can't survive a failed run.
         Try
             System.IO.File.Delete(fileresrisk)
             System.IO.File.Delete(fileresriskrec)
@@ -145,7 +145,8 @@ Partial Public Class RunAERMODHARPScreen
             System.IO.File.Delete(fileworkncrisk)
             System.IO.File.Delete(fileworkncriskrec)
         Catch ex As Exception
-
+            MsgBox("Operation stopped.  Error deleting old risk files.")
+            Exit Sub
         End Try
 
         Dim strGLClist As String
@@ -193,6 +194,8 @@ Partial Public Class RunAERMODHARPScreen
             ' Each calculation must finish before the next input file is written and run, which
             ' keeps the four runs in sequence.
             process.WaitForExit()
+            ' A calculator that ends with an error code is a failed run, like one that cannot start.
+            If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
             MessageBox.Show("Error running resident cancer risk calculations")
@@ -216,6 +219,8 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
+            ' A calculator that ends with an error code is a failed run, like one that cannot start.
+            If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
             MessageBox.Show("Error running worker cancer risk calculations")
@@ -239,6 +244,8 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
+            ' A calculator that ends with an error code is a failed run, like one that cannot start.
+            If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
             MessageBox.Show("Error running resident chronic risk calculations")
@@ -262,6 +269,8 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
+            ' A calculator that ends with an error code is a failed run, like one that cannot start.
+            If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
             MessageBox.Show("Error running worker chronic risk calculations")
@@ -272,7 +281,7 @@ Partial Public Class RunAERMODHARPScreen
 
         btnFinished.Enabled = True
 
-        ' Step 2 is marked done only after all four calculations return without an exception.
+        ' Step 2 is marked done only after all four calculations return without an error.
         INIConnect.INIWrite(projectpath + "\" + GF.ProjectScreen.txtProjectName.Text + ".dice", "STEPS", "Step2", "Y")
 
         ' The report layout depends on whether the default receptor grid was chosen on the

@@ -5,7 +5,7 @@ Partial Public Class RunAERMODHARPScreen
     ''' Builds the summary report from four result files in the project output folder. It loads each
     ''' file into a DataTable and scans for the highest value per receptor id and overall. It then
     ''' fills the HTML template's @ tokens and writes DICESummaryReport.htm. A row-format error
-    ''' returns early. Any other exception is shown and the method continues on to OpenSummaryFile.
+    ''' returns early. Any other exception is shown and the method returns without opening the report.
     ''' </summary>
     Sub CreateCancerRiskReport1()
         ' The four file names are fixed and must sit in a folder named after the project under
@@ -36,6 +36,7 @@ Partial Public Class RunAERMODHARPScreen
         tableW2.Clear()
         tableW2.BeginLoadData()
 
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
             Dim lCount As Integer = 0
             Dim lCount2 As Integer
@@ -215,7 +216,6 @@ Partial Public Class RunAERMODHARPScreen
 
             'start writing summary output
             Dim stemp As String = My.Computer.FileSystem.ReadAllText(GF.AppPath() & "\DICEReportTemplate1.htm")
-            Dim sw As System.IO.StreamWriter
             ' Creating the writer makes or truncates the report file at once. The text goes in
             ' only at sw.Write near the end; everything in between works on the in-memory string.
             ' All four result files are read before this point, so a row-format failure returns
@@ -2103,10 +2103,8 @@ Partial Public Class RunAERMODHARPScreen
             Else
                 ' NetIDRS1 holds the NETID of the single highest resident cancer row. Dropping its
                 ' last character turns a ring id such as "350M" into "350". If no row had a
-                ' RISK_SUM above zero, NetIDRS1 is still "". Remove(-1, 1) then throws
-                ' ArgumentOutOfRangeException, which goes to the outer handler before sw.Write is
-                ' reached.
-                NetIDRS1 = NetIDRS1.Remove(NetIDRS1.Length - 1, 1)
+                ' RISK_SUM above zero, NetIDRS1 is still "" and is left empty.
+                If NetIDRS1 <> "" Then NetIDRS1 = NetIDRS1.Remove(NetIDRS1.Length - 1, 1)
                 stemp = stemp.Replace("@P02", NetIDRS1)
             End If
 
@@ -2120,9 +2118,9 @@ Partial Public Class RunAERMODHARPScreen
                 stemp = stemp.Replace("@P04", GF.ReceptorScreen.txtWorkerDist.Text)
             Else
                 ' Same step as for @P02, applied to the resident chronic file: "1150M" becomes
-                ' "1150". If no RESP value in that file was above zero, NetIDR2 is "" and Remove
-                ' throws into the outer handler before the report text is written.
-                NetIDR2 = NetIDR2.Remove(NetIDR2.Length - 1, 1)
+                ' "1150". If no RESP value in that file was above zero, NetIDR2 is "" and is left
+                ' empty.
+                If NetIDR2 <> "" Then NetIDR2 = NetIDR2.Remove(NetIDR2.Length - 1, 1)
                 stemp = stemp.Replace("@P04", NetIDR2)
             End If
 
@@ -2132,14 +2130,15 @@ Partial Public Class RunAERMODHARPScreen
             sw.Close()
 
         Catch ex As Exception
-            ' The full exception text is shown first, then a generic message. Execution then falls
-            ' through to OpenSummaryFile. Only the row-format Returns inside the reads skip it.
+            ' The report file is released, the full exception text is shown first, then a generic
+            ' message, and the report is not opened.
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(ex.ToString())
             MsgBox("Error writing summary report.")
+            Return
         End Try
 
-        ' This runs after a successful write and after any error caught by the outer handler. It
-        ' is skipped only when a row read fails and the method returns early.
+        ' This runs only after a successful write. Every failure above returns before it.
         OpenSummaryFile()
     End Sub
 End Class

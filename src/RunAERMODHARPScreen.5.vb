@@ -106,6 +106,7 @@ Partial Public Class RunAERMODHARPScreen
 
         Dim ColumnCounter As Integer = 0
 
+        Dim ReportFile As StreamWriter = Nothing
         Try
 
             'Read and input File 1 - Res1CancerRisk
@@ -284,7 +285,7 @@ Partial Public Class RunAERMODHARPScreen
 
             ' Opening the StreamWriter here creates or overwrites DICESummaryReport.htm before any
             ' placeholder is filled.
-            Dim ReportFile = New StreamWriter(ProjectFolder & "\DICESummaryReport.htm")
+            ReportFile = New StreamWriter(ProjectFolder & "\DICESummaryReport.htm")
 
             ReportTemplate = ReportTemplate.Replace("@Q01", GF.ProjectScreen.txtProjectName.Text)
             ReportTemplate = ReportTemplate.Replace("@Q02", GF.ProjectScreen.cbAgency.Text)
@@ -725,9 +726,9 @@ Partial Public Class RunAERMODHARPScreen
             Else
 
                 ' This drops the final character of the receptor ID, so a distance receptor named
-                ' "100M" above becomes "100". Remove needs a non-empty ID, and MaxResAdjNetID is
-                ' set only when some row's risk exceeds zero.
-                MaxResAdjNetID = MaxResAdjNetID.Remove((MaxResAdjNetID.Length - 1), 1)
+                ' "100M" above becomes "100". MaxResAdjNetID is set only when some row's risk
+                ' exceeds zero, and is otherwise left empty.
+                If MaxResAdjNetID <> "" Then MaxResAdjNetID = MaxResAdjNetID.Remove((MaxResAdjNetID.Length - 1), 1)
                 ReportTemplate = ReportTemplate.Replace("@P02", MaxResAdjNetID)
 
             End If
@@ -746,8 +747,8 @@ Partial Public Class RunAERMODHARPScreen
 
             Else
 
-                ' The same trim applies here, with the same need for a non-empty ID.
-                MaxResChronicRecp = MaxResChronicRecp.Remove((MaxResChronicRecp.Length - 1), 1)
+                ' The same trim applies here, and an empty ID is left empty in the same way.
+                If MaxResChronicRecp <> "" Then MaxResChronicRecp = MaxResChronicRecp.Remove((MaxResChronicRecp.Length - 1), 1)
                 ReportTemplate = ReportTemplate.Replace("@P04", MaxResChronicRecp)
 
             End If
@@ -804,12 +805,14 @@ Partial Public Class RunAERMODHARPScreen
             ReportFile.Close()
 
         Catch ex As Exception
+            If ReportFile IsNot Nothing Then ReportFile.Close()
             MsgBox(ex.ToString)
             MsgBox("Error writing summary report.")
+            Exit Sub
         End Try
 
-        ' This runs after the outer Catch as well, so a failed write can still open a report left
-        ' by an earlier run. Only the Exit Sub paths above skip it.
+        ' This runs only after a successful write, so a failed one does not open a report left by
+        ' an earlier run.
         OpenSummaryFile()
 
     End Sub

@@ -59,16 +59,16 @@ Partial Public Class RunAERMODHARPScreen
             InputString1 = "  <AERMODMode>Y</AERMODMode><!--Read AERMOD plot file (Y) or read CSV file (N)-->"
             sb.AppendLine(InputString1)
 
-            InputString1 = "  <GLCList>" & GLCListPath & "</GLCList>"
+            InputString1 = "  <GLCList>" & System.Security.SecurityElement.Escape(GLCListPath) & "</GLCList>"
             sb.AppendLine(InputString1)
 
-            InputString1 = "  <PollutantList>" & PollutantPath & "</PollutantList>"
+            InputString1 = "  <PollutantList>" & System.Security.SecurityElement.Escape(PollutantPath) & "</PollutantList>"
             sb.AppendLine(InputString1)
 
             InputString1 = "  <PathwayRecConc>NA</PathwayRecConc>"
             sb.AppendLine(InputString1)
 
-            InputString1 = "  <Output>" & InputPath & "</Output>"
+            InputString1 = "  <Output>" & System.Security.SecurityElement.Escape(InputPath) & "</Output>"
             sb.AppendLine(InputString1)
 
             InputString1 = "  <PollutantNum>1</PollutantNum>"
@@ -221,7 +221,7 @@ Partial Public Class RunAERMODHARPScreen
             ' if intake index 3 is selected.
             If RiskScreen.chkRes8Hr.Checked = True Then
 
-                Dim Activity As Integer
+                Dim Activity As Integer = RiskScreen.cbRes8HrActivity.SelectedIndex
                 Dim strActivity As String = ""
 
                 Select Case Activity
@@ -689,7 +689,7 @@ Partial Public Class RunAERMODHARPScreen
             InputString1 = "	<Dairy>"
             sb.AppendLine(InputString1)
 
-            InputString1 = "		<Mean>>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
+            InputString1 = "		<Mean>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
             sb.AppendLine(InputString1)
 
             InputString1 = "		<HighEnd>15.9,116,61.4,15.9,15.9,13.2</HighEnd>"

@@ -53,13 +53,13 @@ Partial Public Class RunAERMODHARPScreen
             bldr.AppendLine(Line)
             Line = "  <AERMODMode>Y</AERMODMode><!--Read AERMOD plot file (Y) or read CSV file (N)-->"
             bldr.AppendLine(Line)
-            Line = "  <GLCList>" & glclist & "</GLCList>"
+            Line = "  <GLCList>" & System.Security.SecurityElement.Escape(glclist) & "</GLCList>"
             bldr.AppendLine(Line)
-            Line = "  <PollutantList>" & pollist & "</PollutantList>"
+            Line = "  <PollutantList>" & System.Security.SecurityElement.Escape(pollist) & "</PollutantList>"
             bldr.AppendLine(Line)
             Line = "  <PathwayRecConc>NA</PathwayRecConc>"
             bldr.AppendLine(Line)
-            Line = "  <Output>" & OutputDir & "</Output>"
+            Line = "  <Output>" & System.Security.SecurityElement.Escape(OutputDir) & "</Output>"
             bldr.AppendLine(Line)
             Line = "  <PollutantNum>1</PollutantNum>"
             bldr.AppendLine(Line)
@@ -167,6 +167,7 @@ Partial Public Class RunAERMODHARPScreen
             'Get DBRType based on whether user wants to use 8-hr adjustment factor
             If GF.RiskScreen.chkWorker8Hr.Checked = True Then
                 Dim DBRType As String = "" 'energy level to use
+                FromIndexADult = GF.RiskScreen.cbWorker8HrActivity.SelectedIndex
                 Select Case FromIndexADult
                     Case 0 'Moderate8HR
                         DBRType = "Moderate8HR"

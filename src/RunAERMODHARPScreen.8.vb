@@ -52,15 +52,15 @@ Partial Public Class RunAERMODHARPScreen
             PInput.AppendLine(strLine)
             strLine = "  <AERMODMode>Y</AERMODMode><!--Read AERMOD plot file (Y) or read CSV file (N)-->"
             PInput.AppendLine(strLine)
-            ' Text from the screens and paths is concatenated into the markup unescaped. Any value
-            ' containing &, < or > makes the document malformed.
-            strLine = "  <GLCList>" & GLCList & "</GLCList>"
+            ' The paths are escaped, so a folder or project name with &, < or > keeps the document
+            ' well formed.
+            strLine = "  <GLCList>" & System.Security.SecurityElement.Escape(GLCList) & "</GLCList>"
             PInput.AppendLine(strLine)
-            strLine = "  <PollutantList>" & PolDBList & "</PollutantList>"
+            strLine = "  <PollutantList>" & System.Security.SecurityElement.Escape(PolDBList) & "</PollutantList>"
             PInput.AppendLine(strLine)
             strLine = "  <PathwayRecConc>NA</PathwayRecConc>"
             PInput.AppendLine(strLine)
-            strLine = "  <Output>" & OutputFolder & "</Output>"
+            strLine = "  <Output>" & System.Security.SecurityElement.Escape(OutputFolder) & "</Output>"
             PInput.AppendLine(strLine)
             ' PollutantNum, Append, ReceptorIndex and SourceName are fixed. This method never
             ' writes a multi-pollutant or appending run.
@@ -192,7 +192,7 @@ Partial Public Class RunAERMODHARPScreen
             ' element is written on every path.
             If GF.RiskScreen.chkRes8Hr.Checked = True Then
                 Dim DBRType As String = ""
-                Select Case 0
+                Select Case GF.RiskScreen.cbRes8HrActivity.SelectedIndex
                     Case 0 'Moderate
                         DBRType = "Moderate8HR"
                     Case 1 'Sedentary
@@ -538,7 +538,7 @@ Partial Public Class RunAERMODHARPScreen
 
             strLine = Chr(9) & "<Dairy>"
             PInput.AppendLine(strLine)
-            strLine = Chr(9) & Chr(9) & "<Mean>>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
+            strLine = Chr(9) & Chr(9) & "<Mean>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
             PInput.AppendLine(strLine)
             strLine = Chr(9) & Chr(9) & "<HighEnd>15.9,116,61.4,15.9,15.9,13.2</HighEnd>"
             PInput.AppendLine(strLine)

@@ -56,13 +56,13 @@ Partial Public Class RunAERMODHARPScreen
             linedata.AppendLine(line)
             line = "  <AERMODMode>Y</AERMODMode><!--Read AERMOD plot file (Y) or read CSV file (N)-->"
             linedata.AppendLine(line)
-            line = "  <GLCList>" & GLCFile & "</GLCList>"
+            line = "  <GLCList>" & System.Security.SecurityElement.Escape(GLCFile) & "</GLCList>"
             linedata.AppendLine(line)
-            line = "  <PollutantList>" & PolFile & "</PollutantList>"
+            line = "  <PollutantList>" & System.Security.SecurityElement.Escape(PolFile) & "</PollutantList>"
             linedata.AppendLine(line)
             line = "  <PathwayRecConc>NA</PathwayRecConc>"
             linedata.AppendLine(line)
-            line = "  <Output>" & Inputpath & "</Output>"
+            line = "  <Output>" & System.Security.SecurityElement.Escape(Inputpath) & "</Output>"
             linedata.AppendLine(line)
             ' A single pollutant entry is requested, and Append N means the tool starts a fresh
             ' output rather than adding to earlier results.
@@ -176,11 +176,12 @@ Partial Public Class RunAERMODHARPScreen
             ' else.
             If GF.RiskScreen.chkWorker8Hr.Checked = True Then
 
-                'worker8HR is not set from the screen, so Moderate8HR is used
+                'worker8HR is the activity chosen on the risk settings screen
+                worker8HR = GF.RiskScreen.cbWorker8HrActivity.SelectedIndex
                 DBR8HRTYPE = ""
 
-                ' Case 1 and Case 2 can only be reached once worker8HR is assigned. Any other
-                ' value leaves DBR8HRTYPE empty, which writes an empty DBRType element.
+                ' Any value other than 0, 1 or 2 leaves DBR8HRTYPE empty, which writes an empty
+                ' DBRType element.
                 Select Case worker8HR
 
                     Case 0
@@ -506,7 +507,7 @@ Partial Public Class RunAERMODHARPScreen
             linedata.AppendLine(line)
             line = "	<Dairy>"
             linedata.AppendLine(line)
-            line = "		<Mean>>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
+            line = "		<Mean>5.4,50.9,23.3,5.4,5.4,4.3</Mean>"
             linedata.AppendLine(line)
             line = "		<HighEnd>15.9,116,61.4,15.9,15.9,13.2</HighEnd>"
             linedata.AppendLine(line)

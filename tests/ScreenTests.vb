@@ -200,10 +200,22 @@ Public Class ScreenTests
                rs.txtRes8HrAdjFactor.Text = "4.2"
                rs.txtRes8HrEF.Text = "300"
                rs.cbWorkerED.SelectedIndex = 1
+               rs.chkRes8Hr.Checked = True
+               rs.cbRes8HrActivity.SelectedIndex = 2
+               rs.chkWorker8Hr.Checked = True
+               rs.cbWorker8HrActivity.SelectedIndex = 1
                GF.RunAERMODRiskScreen.BuildResHRAInputFileCancer()
+               GF.RunAERMODRiskScreen.BuildWorkerHRAInputFileCancer()
+               GF.RunAERMODRiskScreen.BuildResHRAInputFileChronic()
                GF.RunAERMODRiskScreen.BuildWorkerHRAInputFileChronic()
                Assert.Empty(Messages)
            End Sub)
+        Dim Read = Function(Name As String) IO.File.ReadAllText(IO.Path.Combine(Folder, Name))
+        ' The 8-hour breathing rate is the activity chosen: light for the resident, sedentary for the worker.
+        Assert.Contains("<DBRType>Light8HR<", Read("ResCancerHRAInput.hra"))
+        Assert.Contains("<DBRType>Light8HR<", Read("ResChronicHRAInput.hra"))
+        Assert.Contains("<DBRType>SedentaryPassive8HR<", Read("WorkerCancerHRAInput.hra"))
+        Assert.Contains("<DBRType>SedentaryPassive8HR<", Read("WorkerChronicHRAInput.hra"))
         Dim Res = IO.File.ReadAllText(IO.Path.Combine(Folder, "ResCancerHRAInput.hra"))
         For Each Value In {"<ExposureDuration>70<", "<IntakeRatePercentile>Mean<", "<FAH3rdTrito16>Y<", "<GLCAdjustmentFactor>4.2<", "<UseAdj>Y<", "<WorkerExposureFrequency>300<"}
             Assert.Contains(Value, Res)

@@ -165,14 +165,38 @@ Public Class Step1Tests
     <Fact>
     Public Sub Step1ReportsAnAERMODRunThatWroteNoPlotfile()
         Dim RunFolder As String = Nothing
+        Dim NoPlotfile = "An error may have occured while running AERMOD.  Please check your project settings."
         UI(Sub()
                RunFolder = FillRun("NoMet")
-               IO.File.Delete(GF.ProjectScreen.txtProfileMet.Text)
+               Dim Profile = GF.ProjectScreen.txtProfileMet.Text
+               IO.File.Move(Profile, Profile & ".gone")
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
-               Assert.Equal({"An error may have occured while running AERMOD.  Please check your project settings."}, Messages)
+               Assert.Equal({NoPlotfile}, Messages)
+               Assert.Equal("Status:  Not completed", GF.RunAERMODRiskScreen.Label4.Text)
+               Assert.False(IO.File.Exists(IO.Path.Combine(RunFolder, "9901AnnualConc.txt")))
+
+               ' A rerun that fails is not passed by the plotfile of the run before it.
+               IO.File.Move(Profile & ".gone", Profile)
+               Answers.Enqueue(DialogResult.No)
+               GF.RunAERMODRiskScreen.btnStep1.PerformClick()
+               IO.File.Delete(Profile)
+               Messages.Clear()
+               GF.RunAERMODRiskScreen.btnStep1.PerformClick()
+               Assert.Equal({NoPlotfile}, Messages)
                Assert.Equal("Status:  Not completed", GF.RunAERMODRiskScreen.Label4.Text)
            End Sub)
-        Assert.False(IO.File.Exists(IO.Path.Combine(RunFolder, "9901AnnualConc.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Step1StopsBeforeAERMODWhenItsInputCannotBeWritten()
+        Dim RunFolder As String = Nothing
+        UI(Sub()
+               RunFolder = FillRun("BadFlag")
+               GF.RiskScreen.txtFlagpole.Text = "1.5m"
+               GF.RunAERMODRiskScreen.btnStep1.PerformClick()
+               Assert.Equal({"An error occured while building the AERMOD input file."}, Messages)
+           End Sub)
+        Assert.False(IO.File.Exists(IO.Path.Combine(RunFolder, "AERMOD.out")))
     End Sub
 
 End Class

@@ -32,7 +32,8 @@ Public Class Step2Tests
     Public Sub Step2AfterTheDefaultGridWritesTheRisksAndTheReport()
         Dim RunFolder As String = Nothing
         UI(Sub()
-               RunFolder = Step1Tests.FillRun("Risk")
+               ' An ampersand in the project name reaches the risk inputs as a name, not as markup.
+               RunFolder = Step1Tests.FillRun("Risk & Co")
                RunBothSteps()
                Assert.Equal({"GLCs have been calculated." & vbCrLf & "Would you like to calculate health risks now (Step 2)?"}, Messages)
                ' Step 3 opens the report that Step 2 wrote.
@@ -43,7 +44,7 @@ Public Class Step2Tests
                        "Res1CancerRisk.csv", "Worker1CancerRisk.csv", "Res2NCChronicRisk.csv", "Worker2NCChronicRisk.csv"}
             Assert.True(IO.File.Exists(File(f)), f)
         Next
-        Assert.Equal("Y", INIConnect.INIRead(File("Risk.dice"), "STEPS", "Step2", ""))
+        Assert.Equal("Y", INIConnect.INIRead(File("Risk & Co.dice"), "STEPS", "Step2", ""))
 
         Dim Report = IO.File.ReadAllText(File("DICESummaryReport.htm"))
         Assert.DoesNotMatch("@[A-Z]", Report)
@@ -84,6 +85,19 @@ Public Class Step2Tests
         Assert.Equal(Math.Round(Highest(IO.Path.Combine(RunFolder, "Worker2NCChronicRisk.csv"), "900M"), 2).ToString(), Cells(Report, "900")(4))
         Assert.Equal({"0", "0", "0", "0", "0"}, Cells(Report, "NA"))
         Assert.Equal(3, Regex.Matches(Report, "<tr><td>NA</td>").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Step2WithNoRiskAboveZeroStillWritesTheReport()
+        Dim RunFolder As String = Nothing
+        UI(Sub()
+               RunFolder = Step1Tests.FillRun("NoRisk")
+               GF.EngineScreen.txtDieselEmissions.Text = "0"
+               RunBothSteps()
+               Assert.Equal({"GLCs have been calculated." & vbCrLf & "Would you like to calculate health risks now (Step 2)?"}, Messages)
+           End Sub)
+        Dim Report = IO.File.ReadAllText(IO.Path.Combine(RunFolder, "DICESummaryReport.htm"))
+        Assert.Equal({"0 at  m"}, Cells(Report, "Highest Cancer Risk (per million)"))
     End Sub
 
     <Fact>

@@ -10,15 +10,16 @@
 Imports System.Globalization
 Imports System.IO
 Imports System.Linq
-Imports System.Text.RegularExpressions
+Imports System.Xml.Linq
 
 Module HRACalc
 
     ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
 
     Function Main(args As String()) As Integer
-        Dim Input = File.ReadAllText(args(0))
-        Dim Tag = Function(Name As String) Regex.Match(Input, "<" & Name & ">([^<]*)</" & Name & ">").Groups(1).Value.Trim()
+        ' The input is read as XML, so a malformed file fails here as it would in the calculator.
+        Dim Input = XDocument.Load(args(0))
+        Dim Tag = Function(Name As String) If(Input.Descendants(Name).FirstOrDefault()?.Value, "").Trim()
         Dim Num = Function(s As String) Double.Parse(s, Inv)
 
         Dim GLCList = File.ReadAllLines(Tag("GLCList"))(0).Split(","c)
