@@ -119,7 +119,7 @@ Public Class ProjectInfo
             RiskScreen.txtWorker8HrAdjFactor.Text = 1
             RiskScreen.txtRes8HrEF.Text = 350
             RiskScreen.txtWorker8HrEF.Text = 250
-            RiskScreen.txtFlagpole.Text = 1.5
+            RiskScreen.txtFlagpole.Text = "1.5"
         ElseIf cbAgency.SelectedItem = "San Joaquin Valley APCD" Then
             RiskScreen.cbResED.Text = 70
             RiskScreen.cbWorkerED.Text = 40
@@ -167,7 +167,7 @@ Public Class ProjectInfo
             RiskScreen.txtWorker8HrAdjFactor.Text = 1
             RiskScreen.txtRes8HrEF.Text = 350
             RiskScreen.txtWorker8HrEF.Text = 250
-            RiskScreen.txtFlagpole.Text = 1.2
+            RiskScreen.txtFlagpole.Text = "1.2"
         ElseIf cbAgency.SelectedItem = "Yolo-Solano AQMD" Then
             RiskScreen.cbResED.Text = 30
             RiskScreen.cbWorkerED.Text = 25
@@ -183,7 +183,7 @@ Public Class ProjectInfo
             RiskScreen.txtWorker8HrAdjFactor.Text = 1
             RiskScreen.txtRes8HrEF.Text = 350
             RiskScreen.txtWorker8HrEF.Text = 250
-            RiskScreen.txtFlagpole.Text = 1.2
+            RiskScreen.txtFlagpole.Text = "1.2"
         Else
             RiskScreen.cbResED.Text = 30
             RiskScreen.cbWorkerED.Text = 25

@@ -160,7 +160,7 @@ Public Class ReceptorInfo
                     RiskScreen.txtWorker8HrAdjFactor.Text = CStr(1)
                     RiskScreen.txtRes8HrEF.Text = CStr(250)
                     RiskScreen.txtWorker8HrEF.Text = CStr(250)
-                    RiskScreen.txtFlagpole.Text = CStr(1.5)
+                    RiskScreen.txtFlagpole.Text = "1.5"
                     MsgBox("Risk setting have been set to Santa Barbara County APCD default values")
                 ElseIf ProjectScreen.cbAgency.SelectedItem = "San Joaquin Valley APCD" Then
                     ' This branch alone uses 70 and 40 for the exposure durations. Every other
@@ -213,7 +213,7 @@ Public Class ReceptorInfo
                     RiskScreen.txtWorker8HrAdjFactor.Text = CStr(1)
                     RiskScreen.txtRes8HrEF.Text = CStr(250)
                     RiskScreen.txtWorker8HrEF.Text = CStr(250)
-                    RiskScreen.txtFlagpole.Text = CStr(1.2)
+                    RiskScreen.txtFlagpole.Text = "1.2"
                     MsgBox("Risk setting have been set to Shasta County AQMD default values")
                 ElseIf ProjectScreen.cbAgency.SelectedItem = "Yolo-Solano AQMD" Then
                     RiskScreen.cbResED.Text = CStr(30)
@@ -230,7 +230,7 @@ Public Class ReceptorInfo
                     RiskScreen.txtWorker8HrAdjFactor.Text = CStr(1)
                     RiskScreen.txtRes8HrEF.Text = CStr(250)
                     RiskScreen.txtWorker8HrEF.Text = CStr(250)
-                    RiskScreen.txtFlagpole.Text = CStr(1.2)
+                    RiskScreen.txtFlagpole.Text = "1.2"
                     MsgBox("Risk setting have been set to Yolo-Solano AQMD default values")
                 Else
                     RiskScreen.cbResED.Text = CStr(30)

@@ -271,16 +271,16 @@ Partial Public Class RunAERMODHARPScreen
 
                 ' The four corner lines are written in the clockwise order set up above:
                 ' lower-left, upper-left, upper-right, lower-right.
-                ln = " " + X1dist.ToString + " " + Y2dist.ToString
+                ln = " " + X1dist.ToString(Globalization.CultureInfo.InvariantCulture) + " " + Y2dist.ToString(Globalization.CultureInfo.InvariantCulture)
                 inputFILE.WriteLine(ln)
 
-                ln = " " + X2dist.ToString + " " + Y1dist.ToString
+                ln = " " + X2dist.ToString(Globalization.CultureInfo.InvariantCulture) + " " + Y1dist.ToString(Globalization.CultureInfo.InvariantCulture)
                 inputFILE.WriteLine(ln)
 
-                ln = " " + X1coord.ToString + " " + Y1coord.ToString
+                ln = " " + X1coord.ToString(Globalization.CultureInfo.InvariantCulture) + " " + Y1coord.ToString(Globalization.CultureInfo.InvariantCulture)
                 inputFILE.WriteLine(ln)
 
-                ln = " " + X2coord.ToString + " " + Y2coord.ToString
+                ln = " " + X2coord.ToString(Globalization.CultureInfo.InvariantCulture) + " " + Y2coord.ToString(Globalization.CultureInfo.InvariantCulture)
                 inputFILE.WriteLine(ln)
 
                 ' This count must match the single stack record that follows.
@@ -1279,14 +1279,14 @@ Partial Public Class RunAERMODHARPScreen
                     ' ≈ 1.4383e-4, and a plotfile value of 5.0 becomes about 7.1916e-4. Val
                     ' returns 0 for text that does not start with a number, and that would make
                     ' every concentration zero.
-                    Dim conc1 As Single = CSng(Mid(Line, 29, 14)) * Val(GF.EngineScreen.txtDieselEmissions.Text) * 453.59 / 31536000
+                    Dim conc1 As Single = Single.Parse(Mid(Line, 29, 14), Globalization.CultureInfo.InvariantCulture) * Val(GF.EngineScreen.txtDieselEmissions.Text) * 453.59 / 31536000
                     ' Everything after the 14-character concentration field, starting at column
                     ' 43, is carried over as-is so the columns after it keep their positions.
                     Dim num2 As String = Mid(Line, 43, 65)
                     ' The width-14 format keeps the new concentration in the same columns as the
                     ' one it replaces. Example: 7.1916e-4 is written as " 7.1916000e-04", which is
                     ' 13 characters padded to 14 on the left.
-                    GLC = num1 + String.Format("{0,14:0.0000000e+00}", conc1) + num2
+                    GLC = num1 + String.Format(Globalization.CultureInfo.InvariantCulture, "{0,14:0.0000000e+00}", conc1) + num2
                     sbAnnualConc.AppendLine(GLC)
                     counter = counter + 1
                 End If

@@ -18,21 +18,21 @@ Partial Public Class RunAERMODHARPScreen
 
         'Resident Cancer Risk
 
-        Dim tableR1 As New DataTable
+        Dim tableR1 As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
         ' Clear has no effect on a new table. BeginLoadData suspends notifications, index upkeep
         ' and constraint checks until EndLoadData is called after the rows are in.
         tableR1.Clear()
         tableR1.BeginLoadData()
 
-        Dim tableW1 As New DataTable
+        Dim tableW1 As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
         tableW1.Clear()
         tableW1.BeginLoadData()
 
-        Dim tableR2 As New DataTable
+        Dim tableR2 As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
         tableR2.Clear()
         tableR2.BeginLoadData()
 
-        Dim tableW2 As New DataTable
+        Dim tableW2 As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
         tableW2.Clear()
         tableW2.BeginLoadData()
 

@@ -75,10 +75,10 @@ Partial Public Class RunAERMODHARPScreen
 
         Dim ReportTemplate As String
 
-        Dim Res1Table As New DataTable
-        Dim Res2Table As New DataTable
-        Dim Worker1Table As New DataTable
-        Dim Worker2Table As New DataTable
+        Dim Res1Table As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
+        Dim Res2Table As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
+        Dim Worker1Table As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
+        Dim Worker2Table As New DataTable With {.Locale = Globalization.CultureInfo.InvariantCulture}
 
 
         Dim ProjectFolder As String

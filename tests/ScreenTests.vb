@@ -2,7 +2,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub ProjectScreenAgencyWritesItsDefaultsIntoTheRiskSettings()
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the flagpole height is still written with a point.
+        UI(Sub() InCulture("de-DE", Sub()
                GF.ProjectScreen.cbAgency.SelectedItem = "San Joaquin Valley APCD"
                Assert.Equal("70", GF.RiskScreen.cbResED.SelectedValue)
                Assert.Equal("40", GF.RiskScreen.cbWorkerED.SelectedValue)
@@ -19,7 +20,7 @@ Public Class ScreenTests
                Assert.Equal("Derived", GF.RiskScreen.cbResIntakeRate.Text)
                Assert.False(GF.RiskScreen.chkFAH16Greater.Checked)
                Assert.Equal("0", GF.RiskScreen.txtFlagpole.Text)
-           End Sub)
+           End Sub))
     End Sub
 
     <Fact>
@@ -150,7 +151,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub ReceptorScreenCustomGridDistrictDefaultsAndRiskSettings()
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the flagpole height is still written with a point.
+        UI(Sub() InCulture("de-DE", Sub()
                Dim r = GF.ReceptorScreen
                Main.ReceptorInfoToolStripMenuItem.PerformClick()
                r.rbCustomGrid.Checked = True
@@ -181,7 +183,7 @@ Public Class ScreenTests
                Assert.True(Main.btnPrevious.Enabled)
                Assert.True(Main.btnNext.Enabled)
                r.chkDistrictRiskDefaults.Checked = True
-           End Sub)
+           End Sub))
     End Sub
 
     <Fact>

@@ -38,14 +38,15 @@ Public Class Step1Tests
     <Fact>
     Public Sub Step1OnTheDefaultGridWritesTheConcentrations()
         Dim RunFolder As String = Nothing
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the files for the other programs still use a point.
+        UI(Sub() InCulture("de-DE", Sub()
                RunFolder = FillRun("Default", False)
                Answers.Enqueue(DialogResult.Yes)
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
                Assert.Equal({RunFolder.Replace("/Default", "\Default") & " does not exist." & vbCr & "Do you want to create this directory?",
                              "GLCs have been calculated." & vbCrLf & "Would you like to calculate health risks now (Step 2)?"}, Messages)
                Assert.Equal("Status:  Completed", GF.RunAERMODRiskScreen.Label4.Text)
-           End Sub)
+           End Sub))
         For Each f In {"Default.dice", "AERMOD.inp", "AERMOD.out", "STK01.PLT"}
             Assert.True(IO.File.Exists(IO.Path.Combine(RunFolder, f)), f)
         Next
@@ -111,7 +112,8 @@ Public Class Step1Tests
     <Fact>
     Public Sub Step1WithDownwashRunsBPIPAndPutsTheBuildingIntoTheSources()
         Dim RunFolder As String = Nothing
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the files for the other programs still use a point.
+        UI(Sub() InCulture("de-DE", Sub()
                RunFolder = FillRun("Downwash")
                GF.ProjectScreen.chkBuildingDownwash.Checked = True
                Dim b = GF.BuildingScreen
@@ -123,7 +125,7 @@ Public Class Step1Tests
                GF.RunAERMODRiskScreen.btnStep1.PerformClick()
                GF.ProjectScreen.chkBuildingDownwash.Checked = False
                Assert.Equal("Status:  Completed", GF.RunAERMODRiskScreen.Label4.Text)
-           End Sub)
+           End Sub))
         ' Position 4 puts the building west of the stack, its near face 10 m away.
         Assert.Equal({"4  8", " -30 -7.5", " -30 7.5", " -10 7.5", " -10 -7.5"}, IO.File.ReadAllLines(IO.Path.Combine(RunFolder, "BPIP.inp")).Skip(6).Take(5))
         Dim Input = IO.File.ReadAllLines(IO.Path.Combine(RunFolder, "AERMOD.inp")).ToList()

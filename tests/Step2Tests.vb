@@ -31,14 +31,15 @@ Public Class Step2Tests
     <Fact>
     Public Sub Step2AfterTheDefaultGridWritesTheRisksAndTheReport()
         Dim RunFolder As String = Nothing
-        UI(Sub()
+        ' On a machine that writes a decimal comma, the report still reads the risk files' numbers.
+        UI(Sub() InCulture("de-DE", Sub()
                ' An ampersand in the project name reaches the risk inputs as a name, not as markup.
                RunFolder = Step1Tests.FillRun("Risk & Co")
                RunBothSteps()
                Assert.Equal({"GLCs have been calculated." & vbCrLf & "Would you like to calculate health risks now (Step 2)?"}, Messages)
                ' Step 3 opens the report that Step 2 wrote.
                Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() GF.RunAERMODRiskScreen.btnView.PerformClick())
-           End Sub)
+           End Sub))
         Dim File = Function(Name As String) IO.Path.Combine(RunFolder, Name)
         For Each f In {"ResCancerHRAInput.hra", "WorkerCancerHRAInput.hra", "ResChronicHRAInput.hra", "WorkerChronicHRAInput.hra",
                        "Res1CancerRisk.csv", "Worker1CancerRisk.csv", "Res2NCChronicRisk.csv", "Worker2NCChronicRisk.csv"}
@@ -47,20 +48,22 @@ Public Class Step2Tests
         Assert.Equal("Y", INIConnect.INIRead(File("Risk & Co.dice"), "STEPS", "Step2", ""))
 
         Dim Report = IO.File.ReadAllText(File("DICESummaryReport.htm"))
+        ' The report shows its numbers as that machine writes them.
+        Dim Shown = New CultureInfo("de-DE")
         Assert.DoesNotMatch("@[A-Z]", Report)
-        Dim PerMillion = Function(Risk As Double) Math.Round(Risk * 1000000, 1).ToString()
+        Dim PerMillion = Function(Risk As Double) Math.Round(Risk * 1000000, 1).ToString(Shown)
         Assert.Equal({PerMillion(Highest(File("Res1CancerRisk.csv"), "RES")) & " at 100 m"}, Cells(Report, "Resident Cancer Risk (per million)"))
-        Assert.Equal({Math.Round(Highest(File("Worker2NCChronicRisk.csv"), "WORK"), 2).ToString() & " at 200 m"}, Cells(Report, "Worker Chronic Hazard Index"))
+        Assert.Equal({Math.Round(Highest(File("Worker2NCChronicRisk.csv"), "WORK"), 2).ToString(Shown) & " at 200 m"}, Cells(Report, "Worker Chronic Hazard Index"))
         ' The highest resident risk of all is shown with its ring's distance.
         Dim Top = Risks(File("Res1CancerRisk.csv")).OrderByDescending(Function(r) r.Value).First()
         Assert.EndsWith("M", Top.NetID)
         Assert.Equal({PerMillion(Top.Value) & " at " & Top.NetID.TrimEnd("M"c) & " m"}, Cells(Report, "Highest Cancer Risk (per million)"))
         Dim Ring = Cells(Report, "350")
         Assert.Equal(PerMillion(Highest(File("Res1CancerRisk.csv"), "350M")), Ring(1))
-        Assert.Equal(Math.Round(Highest(File("Res2NCChronicRisk.csv"), "350M"), 2).ToString(), Ring(2))
+        Assert.Equal(Math.Round(Highest(File("Res2NCChronicRisk.csv"), "350M"), 2).ToString(Shown), Ring(2))
         Assert.Equal(PerMillion(Highest(File("Worker1CancerRisk.csv"), "350M")), Ring(3))
-        Assert.Equal(Math.Round(Highest(File("Worker2NCChronicRisk.csv"), "350M"), 2).ToString(), Ring(4))
-        Assert.Equal(Risks(File("Res1CancerRisk.csv")).Where(Function(r) r.NetID = "4850M").Max(Function(r) r.Conc).ToString(), Cells(Report, "4850")(0))
+        Assert.Equal(Math.Round(Highest(File("Worker2NCChronicRisk.csv"), "350M"), 2).ToString(Shown), Ring(4))
+        Assert.Equal(Risks(File("Res1CancerRisk.csv")).Where(Function(r) r.NetID = "4850M").Max(Function(r) r.Conc).ToString(Shown), Cells(Report, "4850")(0))
     End Sub
 
     <Fact>
