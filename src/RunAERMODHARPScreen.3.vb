@@ -219,7 +219,6 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
-            ' A calculator that ends with an error code is a failed run, like one that cannot start.
             If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
@@ -244,7 +243,6 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
-            ' A calculator that ends with an error code is a failed run, like one that cannot start.
             If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
@@ -269,7 +267,6 @@ Partial Public Class RunAERMODHARPScreen
             process.StartInfo = processStartInfo
             process.Start()
             process.WaitForExit()
-            ' A calculator that ends with an error code is a failed run, like one that cannot start.
             If process.ExitCode <> 0 Then Throw New Exception("HRACalc exit code " & process.ExitCode)
 
         Catch ex As Exception
