@@ -58,12 +58,10 @@ Public Class Convert
             Exit Sub
         End If
         Select Case cbConversion.SelectedIndex
-            Case 0 'feet to m
+            Case 0, 2 'feet to m, ft/s to m/s
                 Value = Value * 0.3048
             Case 1 '°F to K
                 Value = (Value - 32) * 5 / 9 + 273.15
-            Case 2 'ft/s to m/s
-                Value = Value * 0.3048
             Case 3 'ft³/min to m³/s
                 Value = Value * 0.3048 ^ 3 / 60
         End Select

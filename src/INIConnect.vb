@@ -13,12 +13,10 @@ Module INIConnect
         Dim Section As String = ""
         For Each Line As String In System.IO.File.ReadAllLines(INIPath)
             Dim s As String = Line.Trim()
-            If s.StartsWith("[") AndAlso s.EndsWith("]") Then
-                Section = s.Substring(1, s.Length - 2).Trim()
-            ElseIf String.Equals(Section, SectionName, StringComparison.OrdinalIgnoreCase) AndAlso s.Contains("=") Then
-                If String.Equals(s.Substring(0, s.IndexOf("=")).Trim(), KeyName, StringComparison.OrdinalIgnoreCase) Then
-                    Return s.Substring(s.IndexOf("=") + 1).Trim()
-                End If
+            If SectionOf(s) IsNot Nothing Then
+                Section = SectionOf(s)
+            ElseIf String.Equals(Section, SectionName, StringComparison.OrdinalIgnoreCase) AndAlso IsKey(s, KeyName) Then
+                Return s.Substring(s.IndexOf("=") + 1).Trim()
             End If
         Next
         Return DefaultValue
@@ -26,7 +24,7 @@ Module INIConnect
 
     ''' <summary>
     ''' Sets key in [section] to Value, changing the key where it stands, adding it at the end of
-    ''' its section, or adding the section at the end of the file. Nothing is written as empty.
+    ''' its section, or adding the section at the end of the file. An empty Value is written as "key=".
     ''' </summary>
     Public Sub INIWrite(ByVal INIPath As String, ByVal SectionName As String, ByVal KeyName As String, ByVal Value As String)
         Dim Lines As New List(Of String)
@@ -37,11 +35,11 @@ Module INIConnect
         Dim InsertAt As Integer = -1
         For i As Integer = 0 To Lines.Count - 1
             Dim s As String = Lines(i).Trim()
-            If s.StartsWith("[") AndAlso s.EndsWith("]") Then
-                InSection = String.Equals(s.Substring(1, s.Length - 2).Trim(), SectionName, StringComparison.OrdinalIgnoreCase)
+            If SectionOf(s) IsNot Nothing Then
+                InSection = String.Equals(SectionOf(s), SectionName, StringComparison.OrdinalIgnoreCase)
                 If InSection Then InsertAt = i + 1
             ElseIf InSection Then
-                If s.Contains("=") AndAlso String.Equals(s.Substring(0, s.IndexOf("=")).Trim(), KeyName, StringComparison.OrdinalIgnoreCase) Then
+                If IsKey(s, KeyName) Then
                     Lines(i) = NewLine
                     System.IO.File.WriteAllLines(INIPath, Lines)
                     Exit Sub
@@ -57,5 +55,16 @@ Module INIConnect
         End If
         System.IO.File.WriteAllLines(INIPath, Lines)
     End Sub
+
+    ''' <summary>The name of the section that a trimmed "[name]" line opens, or Nothing for any other line.</summary>
+    Private Function SectionOf(ByVal Line As String) As String
+        If Line.StartsWith("[") AndAlso Line.EndsWith("]") Then Return Line.Substring(1, Line.Length - 2).Trim()
+        Return Nothing
+    End Function
+
+    ''' <summary>True when a trimmed line is a "key=value" entry for KeyName.</summary>
+    Private Function IsKey(ByVal Line As String, ByVal KeyName As String) As Boolean
+        Return Line.Contains("=") AndAlso String.Equals(Line.Substring(0, Line.IndexOf("=")).Trim(), KeyName, StringComparison.OrdinalIgnoreCase)
+    End Function
 
 End Module

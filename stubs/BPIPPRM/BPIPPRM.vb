@@ -47,6 +47,8 @@ Module BPIPPRM
         Dim Summary As New Text.StringBuilder
         Summary.AppendLine("BPIPPRM stand-in: " & Title)
         Summary.AppendLine(Tiers.Count & " building tier(s)")
+        ' The tallest tier stands for the building in every direction.
+        Dim Tallest = Tiers.OrderByDescending(Function(t) t.Height).FirstOrDefault()
         For s = 1 To CInt(Number())
             Dim Id = Tokens.Dequeue()
             Number() ' base elevation
@@ -61,8 +63,6 @@ Module BPIPPRM
                 Dim a = d * 10 * Math.PI / 180
                 Dim Along = Function(p As Double()) -(p(0) - Stack(0)) * Math.Sin(a) - (p(1) - Stack(1)) * Math.Cos(a)
                 Dim Across = Function(p As Double()) (p(0) - Stack(0)) * Math.Cos(a) - (p(1) - Stack(1)) * Math.Sin(a)
-                ' The tallest tier stands for the building in every direction.
-                Dim Tallest = Tiers.OrderByDescending(Function(t) t.Height).FirstOrDefault()
                 If Tallest Is Nothing Then
                     For Each v In Values.Values
                         v.Add(0)
