@@ -213,11 +213,11 @@ Public Class Main
         frmRiskSettings.Hide()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnPrevious.Click
+    Private Sub btnPrevious_Click(sender As Object, e As EventArgs) Handles btnPrevious.Click
         PreviousStep()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
         NextStep()
     End Sub
 

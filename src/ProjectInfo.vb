@@ -4,7 +4,7 @@ Public Class ProjectInfo
     ''' The population box is editable only while Urban is checked. Rural starts checked, so the box
     ''' starts disabled.
     ''' </summary>
-    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles rbUrban.CheckedChanged
+    Private Sub rbUrban_CheckedChanged(sender As Object, e As EventArgs) Handles rbUrban.CheckedChanged
 
         If rbUrban.Checked = True Then
             txtUrbanPop.Enabled = True

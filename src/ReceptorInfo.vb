@@ -3,7 +3,7 @@ Public Class ReceptorInfo
     ''' A grid distance box takes input only when this group is enabled and its own checkbox is
     ''' checked. Disabling the group does not clear the boxes or their checkmarks.
     ''' </summary>
-    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles rbCustomGrid.CheckedChanged
+    Private Sub rbCustomGrid_CheckedChanged(sender As Object, e As EventArgs) Handles rbCustomGrid.CheckedChanged
         If rbCustomGrid.Checked Then
             Me.GroupBox3.Enabled = True
         Else
@@ -12,10 +12,9 @@ Public Class ReceptorInfo
     End Sub
 
     ''' <summary>
-    ''' Each distance checkbox is tied to its text box through the Handles clause, not the method
-    ''' name. For example, CheckBox6 handles chkDist4 and CheckBox4 handles chkDist6.
+    ''' Each distance checkbox enables its own text box while it is checked.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist1.CheckedChanged
+    Private Sub chkDist1_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist1.CheckedChanged
         If chkDist1.Checked Then
             Me.txtDist1.Enabled = True
         Else
@@ -24,7 +23,7 @@ Public Class ReceptorInfo
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist2.CheckedChanged
+    Private Sub chkDist2_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist2.CheckedChanged
         If chkDist2.Checked Then
             Me.txtDist2.Enabled = True
         Else
@@ -33,7 +32,7 @@ Public Class ReceptorInfo
 
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist3.CheckedChanged
+    Private Sub chkDist3_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist3.CheckedChanged
         If chkDist3.Checked Then
             Me.txtDist3.Enabled = True
         Else
@@ -42,7 +41,7 @@ Public Class ReceptorInfo
 
     End Sub
 
-    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist4.CheckedChanged
+    Private Sub chkDist4_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist4.CheckedChanged
         If chkDist4.Checked Then
             Me.txtDist4.Enabled = True
         Else
@@ -51,7 +50,7 @@ Public Class ReceptorInfo
 
     End Sub
 
-    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist5.CheckedChanged
+    Private Sub chkDist5_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist5.CheckedChanged
         If chkDist5.Checked Then
             Me.txtDist5.Enabled = True
         Else
@@ -60,7 +59,7 @@ Public Class ReceptorInfo
 
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist6.CheckedChanged
+    Private Sub chkDist6_CheckedChanged(sender As Object, e As EventArgs) Handles chkDist6.CheckedChanged
         If chkDist6.Checked Then
             Me.txtDist6.Enabled = True
         Else
@@ -73,7 +72,7 @@ Public Class ReceptorInfo
     ''' Opening the risk settings hides frmStep4 and disables Previous and Next. Nothing in this
     ''' control turns them back on.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnViewRiskSettings.Click
+    Private Sub btnViewRiskSettings_Click(sender As Object, e As EventArgs) Handles btnViewRiskSettings.Click
         Main.frmRiskSettings.Show()
         Main.frmStep4.Hide()
         Main.btnPrevious.Enabled = False
