@@ -32,7 +32,7 @@ Public Class Main
         iStep = 0
         Me.btnPrevious.Visible = False
 
-        Me.Text = "DICE Tool v" & DICEVersion.ToString
+        Me.Text = "DICE Tool v" & DICEVersion
     End Sub
 
     ''' <summary>

@@ -223,14 +223,11 @@ Public Class ProjectInfo
 
     End Sub
 
-    Public Sub LoadInputFile(filename As String)
+    Public Sub LoadInputFile(InputFilePath As String)
 
         ' One Try covers every field. If any conversion fails, the fields already set stay filled
         ' and every later field keeps its previous value, with only a generic message.
         Try
-            Dim InputFilePath As String
-            InputFilePath = filename
-
             ' The name must be read before the output folder is derived from it below.
             ProjectScreen.txtProjectName.Text = INIRead(InputFilePath, "PROJECT", "ProjectName", "")
             ' The agency is stored as a list index, not a name. Setting it fires
@@ -239,15 +236,13 @@ Public Class ProjectInfo
             ' saved values would be replaced by the defaults. An empty or non-numeric value cannot
             ' convert to an index and ends the whole load at the Catch.
             ProjectScreen.cbAgency.SelectedIndex = INIRead(InputFilePath, "PROJECT", "Agency", "")
-            Dim str = System.IO.Path.GetDirectoryName(filename)
-            Dim str1 = ProjectScreen.txtProjectName.Text
+            Dim ProjectFileFolder = System.IO.Path.GetDirectoryName(InputFilePath)
             ' The output folder is the project file's folder with the folder separator ("\" on
             ' Windows) plus the project name removed. For example, C:\Runs\Site A\x.dice with
             ' name "Site A" gives C:\Runs.
             ' Replace removes every match and is case-sensitive, so a folder not named exactly
             ' after the project is left whole.
-            Dim strout = Replace(str, System.IO.Path.DirectorySeparatorChar & str1, "")
-            ProjectScreen.txtProjectOutput.Text = strout
+            ProjectScreen.txtProjectOutput.Text = Replace(ProjectFileFolder, System.IO.Path.DirectorySeparatorChar & ProjectScreen.txtProjectName.Text, "")
 
             ProjectScreen.txtInventoryYear.Text = INIRead(InputFilePath, "PROJECT", "InventoryYear", "")
             ProjectScreen.txtSurfaceMet.Text = INIRead(InputFilePath, "MET", "SurfaceMet", "")

@@ -3,7 +3,6 @@ Imports Microsoft.VisualBasic.FileIO
 
 
 Partial Public Class RunAERMODHARPScreen
-    Inherits UserControl
 
 
     ''' <summary>

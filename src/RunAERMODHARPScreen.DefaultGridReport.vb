@@ -1,5 +1,4 @@
 Partial Public Class RunAERMODHARPScreen
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Builds the summary report from four result files in the project output folder. It loads each

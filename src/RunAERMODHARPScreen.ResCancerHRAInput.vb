@@ -1,5 +1,4 @@
 Partial Public Class RunAERMODHARPScreen
-    Inherits UserControl
 
     '*******************************************************
     'Build the HRA input file for resident cancer risk
@@ -50,7 +49,7 @@ Partial Public Class RunAERMODHARPScreen
             InputString1 = "<HRA>"
             sb.AppendLine(InputString1)
 
-            InputString1 = "  <HRAVERSION>" & DICEVersion.ToString() & "</HRAVERSION>"
+            InputString1 = "  <HRAVERSION>" & DICEVersion & "</HRAVERSION>"
             sb.AppendLine(InputString1)
 
             InputString1 = "  <Title>Res1</Title>"

@@ -1,7 +1,6 @@
 Imports System.IO
 
 Partial Public Class RunAERMODHARPScreen
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Build HRA input file
@@ -46,7 +45,7 @@ Partial Public Class RunAERMODHARPScreen
             PInput.AppendLine(strLine)
             ' The version element carries GF.DICEVersion, so each file records which DICE build
             ' produced it.
-            strLine = "  <HRAVERSION>" & GF.DICEVersion.ToString & "</HRAVERSION>"
+            strLine = "  <HRAVERSION>" & GF.DICEVersion & "</HRAVERSION>"
             PInput.AppendLine(strLine)
             strLine = "  <Title>Res2</Title>"
             PInput.AppendLine(strLine)

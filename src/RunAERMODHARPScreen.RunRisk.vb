@@ -1,5 +1,4 @@
 Partial Public Class RunAERMODHARPScreen
-    Inherits System.Windows.Forms.UserControl
 
     Public Function CreatePeriodHeader() As String
 

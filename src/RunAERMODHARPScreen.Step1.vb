@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Text
 
 Partial Public Class RunAERMODHARPScreen
-    Inherits UserControl
 
     ' CALCULATE GLCS
     Private Sub btnStep1_Click(sender As Object, e As EventArgs) Handles btnStep1.Click
@@ -301,8 +300,6 @@ Partial Public Class RunAERMODHARPScreen
                 MessageBox.Show("An error occured while building the BPIP input file.")
                 ' BPIP is not run on a missing or partial input.
                 Exit Sub
-            Finally
-                FileClose(1)
             End Try
 
             'RUN BPIP
@@ -354,7 +351,7 @@ Partial Public Class RunAERMODHARPScreen
         Try
             inputFILE = New StreamWriter(AERMODinputfileAnnual, False)
 
-            inputFILE.WriteLine("**AERMOD INPUT FILE CREATED BY HARP DICE TOOL VERSION " + GF.DICEVersion.ToString)
+            inputFILE.WriteLine("**AERMOD INPUT FILE CREATED BY HARP DICE TOOL VERSION " + GF.DICEVersion)
 
             inputFILE.WriteLine("**DATE CREATED: " + DateTime.Now.ToString)
 
@@ -1271,7 +1268,7 @@ Partial Public Class RunAERMODHARPScreen
                 If Strings.Left(Line, 1) <> "*" Then
                     ' The first 28 characters are the two 14-wide coordinate fields, copied
                     ' unchanged so receptor locations in the output match the plotfile exactly.
-                    Dim num1 As String = Strings.Left(Line, 28)
+                    Dim Coordinates As String = Strings.Left(Line, 28)
                     ' AERMOD ran with an emission rate of 1 (see SRCPARAM), so each plotfile value
                     ' is a concentration per unit emission rate. It is scaled here by the engine's
                     ' yearly emissions. 453.59 converts pounds to grams, and 31,536,000 is the
@@ -1279,14 +1276,14 @@ Partial Public Class RunAERMODHARPScreen
                     ' ≈ 1.4383e-4, and a plotfile value of 5.0 becomes about 7.1916e-4. Val
                     ' returns 0 for text that does not start with a number, and that would make
                     ' every concentration zero.
-                    Dim conc1 As Single = Single.Parse(Mid(Line, 29, 14), Globalization.CultureInfo.InvariantCulture) * Val(GF.EngineScreen.txtDieselEmissions.Text) * 453.59 / 31536000
+                    Dim Concentration As Single = Single.Parse(Mid(Line, 29, 14), Globalization.CultureInfo.InvariantCulture) * Val(GF.EngineScreen.txtDieselEmissions.Text) * 453.59 / 31536000
                     ' Everything after the 14-character concentration field, starting at column
                     ' 43, is carried over as-is so the columns after it keep their positions.
-                    Dim num2 As String = Mid(Line, 43, 65)
+                    Dim TrailingColumns As String = Mid(Line, 43, 65)
                     ' The width-14 format keeps the new concentration in the same columns as the
                     ' one it replaces. Example: 7.1916e-4 is written as " 7.1916000e-04", which is
                     ' 13 characters padded to 14 on the left.
-                    GLC = num1 + String.Format(Globalization.CultureInfo.InvariantCulture, "{0,14:0.0000000e+00}", conc1) + num2
+                    GLC = Coordinates + String.Format(Globalization.CultureInfo.InvariantCulture, "{0,14:0.0000000e+00}", Concentration) + TrailingColumns
                     sbAnnualConc.AppendLine(GLC)
                     counter = counter + 1
                 End If

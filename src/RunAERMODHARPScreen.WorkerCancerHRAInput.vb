@@ -1,5 +1,4 @@
 Partial Public Class RunAERMODHARPScreen
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Builds the whole worker cancer input file in memory and writes it in one step at the end, so
@@ -47,7 +46,7 @@ Partial Public Class RunAERMODHARPScreen
             bldr.AppendLine(Line)
             Line = "<HRA>"
             bldr.AppendLine(Line)
-            Line = "  <HRAVERSION>" & GF.DICEVersion.ToString & "</HRAVERSION>"
+            Line = "  <HRAVERSION>" & GF.DICEVersion & "</HRAVERSION>"
             bldr.AppendLine(Line)
             Line = "  <Title>Worker1</Title>"
             bldr.AppendLine(Line)

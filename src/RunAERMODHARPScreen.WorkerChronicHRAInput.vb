@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Text
 
 Partial Public Class RunAERMODHARPScreen
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Builds the chronic non-cancer worker HRA input in memory and writes it only at the end, so a
@@ -50,7 +49,7 @@ Partial Public Class RunAERMODHARPScreen
             linedata.AppendLine(line)
             ' The DICE version is recorded so the generated file can be matched to the tool build
             ' that wrote it.
-            line = "  <HRAVERSION>" & GF.DICEVersion.ToString & "</HRAVERSION>"
+            line = "  <HRAVERSION>" & GF.DICEVersion & "</HRAVERSION>"
             linedata.AppendLine(line)
             line = "  <Title>Worker2</Title>"
             linedata.AppendLine(line)
