@@ -103,8 +103,8 @@ Public Class ProjectInfo
         ' Agencies are matched by their exact list text. Renaming an entry in the designer list
         ' silently sends it to the general defaults in the Else branch.
         If cbAgency.SelectedItem = "Santa Barbara County APCD" Then
-            ' Numbers are written into Text as strings. Decimals such as 1.5 are formatted with
-            ' the current culture.
+            ' Numbers are written into Text as strings. The decimal flagpole heights are written
+            ' as literals, so they keep their point whatever the current culture.
             RiskScreen.cbResED.Text = 30
             RiskScreen.cbWorkerED.Text = 25
             RiskScreen.cbResIntakeRate.SelectedIndex = 3
