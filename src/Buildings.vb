@@ -1,32 +1,32 @@
 Public Class BuildingInfo
     ''' <summary>
-    ''' Setting Handled to True discards the key. Asc 8 is backspace.
+    ''' Setting Handled to True discards the key.
     ''' </summary>
     Private Sub txtBuildingDistance_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBuildingDistance.KeyPress
         ' Only allow numeric input, one decimal point and backspace keystrokes 
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or
                      e.KeyChar = "." Or
-                     Asc(e.KeyChar) = 8)
+                     Asc(e.KeyChar) = Keys.Back)
     End Sub
     Private Sub txtBuildingHeight_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBuildingHeight.KeyPress
         ' Only allow numeric input, one decimal point and backspace keystrokes 
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or
                      e.KeyChar = "." Or
-                     Asc(e.KeyChar) = 8)
+                     Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub txtBuildingXdim_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBuildingXdim.KeyPress
         ' Only allow numeric input, one decimal point and backspace keystrokes 
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or
                      e.KeyChar = "." Or
-                     Asc(e.KeyChar) = 8)
+                     Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub txtBuildingYdim_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBuildingYdim.KeyPress
         ' Only allow numeric input, one decimal point and backspace keystrokes 
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or
                      e.KeyChar = "." Or
-                     Asc(e.KeyChar) = 8)
+                     Asc(e.KeyChar) = Keys.Back)
     End Sub
     Private Sub BuildingInfo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

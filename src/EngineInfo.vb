@@ -51,47 +51,47 @@ Public Class EngineInfo
     End Sub
 
     Private Sub txtEngineHP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEngineHP.KeyPress   'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        ' Only digits, the decimal point and Backspace (code 8) get through, so no minus sign can
+        ' Only digits, the decimal point and Backspace get through, so no minus sign can
         ' be typed. More than one point can, and Val stops reading at the second one.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)    'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)    'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtEngineLoadFactor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEngineLoadFactor.KeyPress   'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub txtEngineAnnualUsage_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEngineAnnualUsage.KeyPress   'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub txtDieselEF_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDieselEF.KeyPress   'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)    'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)    'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtDieselEmissions_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDieselEmissions.KeyPress    'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
         ' The calculated result is written through Text, which raises no KeyPress, so this filter
         ' only limits what the user types into the box.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtStackHeight_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStackHeight.KeyPress    'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtStackDiameter_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStackDiameter.KeyPress  'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtStackTemp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStackTemp.KeyPress  'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtStackVelocity_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStackVelocity.KeyPress  'Con KeyPress en VB utilizas la propiedad Handled EventArgs e para manejar si se maneja o no una pulsación de tecla
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub txtStackExitFlowRate_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStackExitFlowRate.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back) 'Si pulsamos cualquier otra tecla distinta a un numero + el punto decimal. para que solo se puedan escribir numeros hay que ponerle 'Not' a la propiedad, si no le pones Not, sólo puedes escribir puntos, letras,...
     End Sub
 
     Private Sub btnDieselEmissionsCalc_Click(sender As Object, e As EventArgs) Handles btnDieselEmissionsCalc.Click

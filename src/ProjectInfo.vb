@@ -15,12 +15,12 @@ Public Class ProjectInfo
     End Sub
 
     ''' <summary>
-    ''' Only digits and backspace (code 8) are accepted. Pasted text is not filtered by KeyPress.
+    ''' Only digits and backspace are accepted. Pasted text is not filtered by KeyPress.
     ''' MaxLength limits the year to four characters.
     ''' </summary>
     Private Sub txtInventoryYear_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtInventoryYear.KeyPress
         ' check for a valid key.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8)
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     ''' <summary>
@@ -29,12 +29,12 @@ Public Class ProjectInfo
     ''' </summary>
     Private Sub txtBaseElev_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtBaseElev.KeyPress
         ' check for a valid key.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub txtUrbanPop_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtUrbanPop.KeyPress
         ' check for a valid key.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = 8)
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = "." Or Asc(e.KeyChar) = Keys.Back)
     End Sub
 
     Private Sub btnProjectOutput_Click(sender As Object, e As EventArgs) Handles btnProjectOutput.Click

@@ -20,7 +20,7 @@ Partial Public Class RunAERMODHARPScreen
         If Directory.Exists(RunFolder) = False Then
             ' The folder is created only with the user's consent. Declining ends the run before
             ' anything is written.
-            If MessageBox.Show(RunFolder + " does not exist." + Chr(13) + "Do you want to create this directory?", "Create Directory", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            If MessageBox.Show(RunFolder + " does not exist." + vbCr + "Do you want to create this directory?", "Create Directory", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 Directory.CreateDirectory(RunFolder)
             Else
                 Exit Sub
@@ -1307,7 +1307,7 @@ Partial Public Class RunAERMODHARPScreen
         Call INIWrite(RunFolder + "\" + GF.ProjectScreen.txtProjectName.Text + ".dice", "STEPS", "Step1", "Y")
         ' The risk step starts only if the user agrees. Otherwise Step 2 can be run later from the
         ' saved GLC file.
-        If MessageBox.Show("GLCs have been calculated." + Chr(13) + Chr(10) + "Would you like to calculate health risks now (Step 2)?", "Finished", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+        If MessageBox.Show("GLCs have been calculated." + vbCrLf + "Would you like to calculate health risks now (Step 2)?", "Finished", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             RunRisk()
         End If
 
